@@ -1,0 +1,4 @@
+Partial Class FormLine
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,6 @@
+Imports System.Management
+
+Partial Public Class FormLine
+    Inherits System.Windows.Forms.Form
+
+End Class
