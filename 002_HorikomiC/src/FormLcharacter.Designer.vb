@@ -438,7 +438,7 @@ Partial Class FormLcharacter
         'rbnUnit1000
         '
         Me.rbnUnit1000.AutoSize = True
-        Me.rbnUnit1000.Location = New System.Drawing.Point(194, 6)
+        Me.rbnUnit1000.Location = New System.Drawing.Point(165, 6)
         Me.rbnUnit1000.Name = "rbnUnit1000"
         Me.rbnUnit1000.Size = New System.Drawing.Size(75, 16)
         Me.rbnUnit1000.TabIndex = 2
@@ -447,7 +447,7 @@ Partial Class FormLcharacter
         'rbnUnit1
         '
         Me.rbnUnit1.AutoSize = True
-        Me.rbnUnit1.Location = New System.Drawing.Point(137, 6)
+        Me.rbnUnit1.Location = New System.Drawing.Point(100, 6)
         Me.rbnUnit1.Name = "rbnUnit1"
         Me.rbnUnit1.Size = New System.Drawing.Size(51, 16)
         Me.rbnUnit1.TabIndex = 1
@@ -465,7 +465,7 @@ Partial Class FormLcharacter
         'rbnUnit100
         '
         Me.rbnUnit100.AutoSize = True
-        Me.rbnUnit100.Location = New System.Drawing.Point(275, 6)
+        Me.rbnUnit100.Location = New System.Drawing.Point(268, 6)
         Me.rbnUnit100.Name = "rbnUnit100"
         Me.rbnUnit100.Size = New System.Drawing.Size(67, 16)
         Me.rbnUnit100.TabIndex = 3
