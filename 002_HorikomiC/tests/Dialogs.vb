@@ -33,10 +33,11 @@ Public Class Dialogs
                 Dim b As Button = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = Answer)
                 If b Is Nothing Then b = AllControls(f).OfType(Of Button)().First()
                 b.PerformClick()
-            ElseIf name = "FileDialogForm" AndAlso FileName IsNot Nothing Then
+            ElseIf name = "DialogForm" AndAlso FileName IsNot Nothing Then
+                ' Mono's file dialog: the file name box stands level with its "File name:" label.
                 Known.Add(f)
-                Dim box As ComboBox = AllControls(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                box.Text = FileName
+                Dim lbl As Control = AllControls(f).First(Function(x) x.Text = "File name:")
+                AllControls(f).OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - lbl.Top) < 10).Text = FileName
                 AllControls(f).OfType(Of Button)().First(Function(x) x.Text.Replace("&", "") = "Open" OrElse x.Text.Replace("&", "") = "Save").PerformClick()
             End If
         Next
