@@ -431,6 +431,25 @@ Partial Public Class FormSumitori
         Close()
     End Sub
 
+    Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
+        Try
+            SaveFileDialog1.FileName = "SumitoriData"
+            If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+            Dim sw As New StreamWriter(SaveFileDialog1.FileName)
+            For i As Integer = 0 To DataGridView1.RowCount - 1
+                Xv = DataGridView1.Item(0, i).Value
+                Yv = DataGridView1.Item(1, i).Value
+                Zv = DataGridView1.Item(2, i).Value
+                Av = DataGridView1.Item(3, i).Value
+                If Xv = 0.0 And Yv = 0.0 And Zv = 0.0 And Av = 0.0 Then Exit For
+                sw.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
+            Next
+            sw.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
     Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim i As Integer

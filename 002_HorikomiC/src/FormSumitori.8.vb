@@ -319,6 +319,38 @@ Partial Public Class FormSumitori
         End If
 
     End Sub
+    Private Sub BtnTimeA_Click(sender As Object, e As EventArgs) Handles BtnTimeA.Click
+        Dim frmshow As New FormNcTime
+        If analysis(0) = False Then Return
+        If Not File.Exists(FilePath) Then
+            If English Then MessageBox.Show("There is no Roughing NC file.", "Confirmation") Else MessageBox.Show("荒取りＮＣファイル名が存在しません。", "確認")
+            Return
+        End If
+        Pmd(3) = RapidZ
+        If GetNcTime(FilePath) = 1 Then
+            If English Then MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation") Else MessageBox.Show("エラーがあるので実行できません。", "確認")
+            Return
+        End If
+        frmshow.LblFile.Text = txtFile.Text
+        frmshow.ShowDialog()
+    End Sub
+
+    Private Sub BtnTimeS_Click(sender As Object, e As EventArgs) Handles BtnTimeS.Click
+        Dim frmshow As New FormNcTime
+        If analysis(0) = False Then Return
+        If Not File.Exists(FilePath2) Then
+            If English Then MessageBox.Show("There is no Finish NC file.", "Confirmation") Else MessageBox.Show("仕上ＮＣファイル名が存在しません。", "確認")
+            Return
+        End If
+        Pmd(3) = RapidZ
+        If GetNcTime(FilePath2) = 1 Then
+            If English Then MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation") Else MessageBox.Show("エラーがあるので実行できません。", "確認")
+            Return
+        End If
+        frmshow.LblFile.Text = txtFile2.Text
+        frmshow.ShowDialog()
+    End Sub
+
     '****図形表示のための属性を求める*****
     Private Sub ZukeiPlot(ByVal flag As Integer)
         ' flag 1 puts the lower outline RoughH below each row's Z, and any other flag uses
