@@ -6,7 +6,7 @@ Partial Public Class FormSikakuana2
             ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles btnRead.Click
         Dim value As String
-        Dim p(8) As Double
+        Dim p(9) As Double
         Try
 
             If rbnUnit1.Checked = True Then
