@@ -65,13 +65,11 @@ Module DispModule
         xy(3) = vm(7) * b1 + vm(8) * b2 + vm(9) * b3
     End Sub
 
-    ''' <summary>Turns the point (x, y) by ang degrees about the origin, counterclockwise, in place.</summary>
-    Public Sub gorot2(ByRef x As Double, ByRef y As Double, ByVal ang As Double)
-        Dim c As Double = Math.Cos(ang * Math.PI / 180)
-        Dim s As Double = Math.Sin(ang * Math.PI / 180)
-        Dim x1 As Double = x * c - y * s
-        y = x * s + y * c
-        x = x1
+    ''' <summary>The point (x, y, z) becomes matrix × (point − bxy), in place, as gorot does.</summary>
+    Public Sub gorot2(ByRef x As Double, ByRef y As Double, ByRef z As Double)
+        Dim p() As Double = {0, x, y, z}
+        gorot(p)
+        x = p(1) : y = p(2) : z = p(3)
     End Sub
 
     Public Sub movf(ByVal n As Integer, ByVal a() As Double, ByVal b() As Double)

@@ -198,7 +198,7 @@ Partial Public Class FormSumitori
 
         End If
 
-        ' sita is always 0 here, so every point goes through gorot2 with a zero angle.
+        ' sita is always 0 here, so every point goes through gorot2 at z 0.
         sita = 0
         For i = 1 To 11
             '位置補正１回目

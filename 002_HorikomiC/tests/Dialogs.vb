@@ -34,8 +34,8 @@ Public Class Dialogs
                 If b Is Nothing Then b = AllControls(f).OfType(Of Button)().First()
                 b.PerformClick()
             ElseIf name = "DialogForm" AndAlso FileName IsNot Nothing Then
-                ' Mono's file dialog: the file name box stands level with its "File name:" label.
-                Known.Add(f)
+                ' Mono's file dialog (one form for every showing): the file name box stands level with
+                ' its "File name:" label.
                 Dim lbl As Control = AllControls(f).First(Function(x) x.Text = "File name:")
                 AllControls(f).OfType(Of ComboBox)().First(Function(c) Math.Abs(c.Top - lbl.Top) < 10).Text = FileName
                 AllControls(f).OfType(Of Button)().First(Function(x) x.Text.Replace("&", "") = "Open" OrElse x.Text.Replace("&", "") = "Save").PerformClick()

@@ -19,13 +19,13 @@ Public Class DispModuleTests
         Dim p() As Double = {0, 3, 0, 5}
         DispModule.gorot(p)
         Assert.Equal(0, p(1), 9) : Assert.Equal(2, p(2), 9) : Assert.Equal(5, p(3), 9)
+        ' gorot2 does the same on three numbers in place (the corner form's row angle).
         DispModule.bxy(1) = 0
+        Dim x As Double = 10, y As Double = 0, z As Double = 0
+        DispModule.gorot2(x, y, z)
+        Assert.Equal(0, x, 9) : Assert.Equal(10, y, 9) : Assert.Equal(0, z, 9)
         ia(1) = 0
         DispModule.rot3dp(ia, ang)
-
-        Dim x As Double = 10, y As Double = 0
-        DispModule.gorot2(x, y, 30)
-        Assert.Equal(8.660254, x, 5) : Assert.Equal(5, y, 9)
 
         Dim l As New HorikomiC.Line(0, 0, 10, 0)
         Assert.Equal(2, l.Para(1, 2).SP.Y, 9)
