@@ -20,7 +20,7 @@ Public Class FormSumitoriTests
         Next
         f.CmboxRD.Text = "Type1" : f.CmboxRU.Text = "Type0" : f.CmboxLU.Text = "Type0" : f.CmboxLD.Text = "Type0"
         f.RdoBtnYes.Checked = True
-        f.DataGridView1.Rows.Add(10.0, 20.0, 0.0, 0.0)
+        f.DataGridView1.Rows.Add(10.0, 20.0, 0.0, 90.0)
         f.txtDir.Text = dir
         f.txtFile.Text = "R.nc" : f.txtFile2.Text = "F.nc" : f.txtFile3.Text = "C.nc"
         Return f
@@ -40,12 +40,13 @@ Public Class FormSumitoriTests
     Public Sub StartWritesTheCornerArcInRoughingFinishAndCheck()
         Dim dir As String = Nothing
         Started(dir).Close()
-        ' Corner (30, 5), tool R 3: along y = 5 + 3 to x = 30 - 5, arc of R 5 - 3 about (25, 10), up x = 27.
-        Dim arc As String = String.Join(Environment.NewLine, "G01X25.000Y8.000", "G03X27.000Y10.000I0.000J2.000", "G01X27.000Y12.000")
+        ' Corner (30, 5) of the pocket, turned 90 degrees about the row (10, 20), tool R 3: along x = 22
+        ' to y = 35, arc of R 5 - 3 about (20, 35), along y = 37.
+        Dim arc As String = String.Join(Environment.NewLine, "G01X22.000Y35.000", "G03X20.000Y37.000I-2.000J0.000", "G01X18.000Y37.000")
         Dim rough As String = File.ReadAllText(dir & "\R.nc")
-        Assert.Contains(String.Join(Environment.NewLine, "G00X23.000Y10.000", "G00Z2.000", "G01Z0.000", "(--- Z -2.000 ---)", "G01X23.000Y8.000Z-2.000", arc), rough)
-        Assert.Contains("G01X23.000Y8.000Z-4.000", rough)
-        Assert.Contains(String.Join(Environment.NewLine, "G01Z-4.000", "( 1 TIMES )", "G01X23.000Y8.000", arc), File.ReadAllText(dir & "\F.nc"))
+        Assert.Contains(String.Join(Environment.NewLine, "G00X20.000Y33.000", "G00Z2.000", "G01Z0.000", "(--- Z -2.000 ---)", "G01X22.000Y33.000Z-2.000", arc), rough)
+        Assert.Contains("G01X22.000Y33.000Z-4.000", rough)
+        Assert.Contains(String.Join(Environment.NewLine, "G01Z-4.000", "( 1 TIMES )", "G01X22.000Y33.000", arc), File.ReadAllText(dir & "\F.nc"))
         Assert.Contains(String.Join(Environment.NewLine, "M01", "M03"), File.ReadAllText(dir & "\C.nc"))
         Directory.Delete(dir, True)
     End Sub
@@ -99,7 +100,7 @@ Public Class FormSumitoriTests
             f.btnClear.PerformClick()
             f.rbnUnit1.Checked = True : f.rbnNoNC.Checked = True
             f.btnRead.PerformClick()
-            Assert.Equal({"10 20 0 0", "-5 7.5 -1 90"}, File.ReadAllLines(Path.Combine(dir, "pts.txt")))
+            Assert.Equal({"10 20 0 90", "-5 7.5 -1 90"}, File.ReadAllLines(Path.Combine(dir, "pts.txt")))
             ' A row inserted above the second ends the list: one Z goes into the first row only.
             f.DataGridView1.CurrentCell = f.DataGridView1(0, 1)
             f.btnInsert.PerformClick()
