@@ -361,7 +361,8 @@ Module DispModule
     End Function
 
     ''' <summary>
-    ''' Reads one line of a point file into values(1..n), each number multiplied by unit. NCflag 0:
+    ''' Reads one line of a point file into values(1..n); a number without a decimal point is
+    ''' multiplied by unit (the forms' 小数点がない時 buttons). NCflag 0:
     ''' the first n numbers in order (missing ones 0). NCflag 1: the number after each of X Y Z A W
     ''' H R E F (for n = 8: X Y Z A W H R F); a missing letter leaves its slot as it was. False for
     ''' a line that gives no number.
@@ -375,7 +376,7 @@ Module DispModule
             For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(s, "([A-Z])\s*([-+]?(\d+\.?\d*|\.\d+))")
                 Dim k As Integer = letters.IndexOf(m.Groups(1).Value)
                 If k >= 0 And k < n Then
-                    values(k + 1) = Double.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture) * unit
+                    values(k + 1) = UnitNum(m.Groups(2).Value, unit)
                     found = True
                 End If
             Next
@@ -385,12 +386,16 @@ Module DispModule
             For i As Integer = 1 To n
                 values(i) = 0
                 If i <= tokens.Length AndAlso Double.TryParse(tokens(i - 1), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
-                    values(i) = d * unit
+                    values(i) = UnitNum(tokens(i - 1), unit)
                     found = True
                 End If
             Next
         End If
         Return found
+    End Function
+
+    Private Function UnitNum(ByVal s As String, ByVal unit As Double) As Double
+        Return Double.Parse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture) * If(s.Contains("."), 1, unit)
     End Function
 
     '___________________________________ 加工時間 ___________________________________

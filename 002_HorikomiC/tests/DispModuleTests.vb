@@ -41,8 +41,8 @@ Public Class DispModuleTests
     <Fact>
     Public Sub GetDataReadsBothFormatsAndSkipsLinesWithoutNumbers()
         Dim v(4) As Double
-        Assert.True(DispModule.GetData(0.001, 0, "1000 -2000 500", 4, v))
-        Assert.Equal({0, 1, -2, 0.5, 0}, v)
+        Assert.True(DispModule.GetData(0.001, 0, "1000 -2000 1.5", 4, v))
+        Assert.Equal({0, 1, -2, 1.5, 0}, v)
         v = {0, 9, 9, 9, 9}
         Assert.True(DispModule.GetData(1, 1, "G01X5.Z-2.5F100", 4, v))
         Assert.Equal({0, 5, 9, -2.5, 9}, v)
