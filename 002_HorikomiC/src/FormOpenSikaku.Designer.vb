@@ -496,7 +496,7 @@ Partial Class FormOpenSikaku
         'RdoBtnYes
         '
         Me.RdoBtnYes.AutoSize = True
-        Me.RdoBtnYes.Location = New System.Drawing.Point(91, 6)
+        Me.RdoBtnYes.Location = New System.Drawing.Point(60, 6)
         Me.RdoBtnYes.Name = "RdoBtnYes"
         Me.RdoBtnYes.Size = New System.Drawing.Size(41, 16)
         Me.RdoBtnYes.TabIndex = 1
@@ -506,7 +506,7 @@ Partial Class FormOpenSikaku
         'RdoBtnNo
         '
         Me.RdoBtnNo.AutoSize = True
-        Me.RdoBtnNo.Location = New System.Drawing.Point(183, 6)
+        Me.RdoBtnNo.Location = New System.Drawing.Point(150, 6)
         Me.RdoBtnNo.Name = "RdoBtnNo"
         Me.RdoBtnNo.Size = New System.Drawing.Size(42, 16)
         Me.RdoBtnNo.TabIndex = 2
@@ -536,7 +536,7 @@ Partial Class FormOpenSikaku
         'rbnRapid
         '
         Me.rbnRapid.AutoSize = True
-        Me.rbnRapid.Location = New System.Drawing.Point(91, 6)
+        Me.rbnRapid.Location = New System.Drawing.Point(60, 6)
         Me.rbnRapid.Name = "rbnRapid"
         Me.rbnRapid.Size = New System.Drawing.Size(75, 16)
         Me.rbnRapid.TabIndex = 1
@@ -546,7 +546,7 @@ Partial Class FormOpenSikaku
         'rbnSame
         '
         Me.rbnSame.AutoSize = True
-        Me.rbnSame.Location = New System.Drawing.Point(183, 6)
+        Me.rbnSame.Location = New System.Drawing.Point(150, 6)
         Me.rbnSame.Name = "rbnSame"
         Me.rbnSame.Size = New System.Drawing.Size(60, 16)
         Me.rbnSame.TabIndex = 2
@@ -784,7 +784,7 @@ Partial Class FormOpenSikaku
         'rbnUnit1
         '
         Me.rbnUnit1.AutoSize = True
-        Me.rbnUnit1.Location = New System.Drawing.Point(137, 6)
+        Me.rbnUnit1.Location = New System.Drawing.Point(105, 6)
         Me.rbnUnit1.Name = "rbnUnit1"
         Me.rbnUnit1.Size = New System.Drawing.Size(51, 16)
         Me.rbnUnit1.TabIndex = 1
@@ -794,7 +794,7 @@ Partial Class FormOpenSikaku
         'rbnUnit1000
         '
         Me.rbnUnit1000.AutoSize = True
-        Me.rbnUnit1000.Location = New System.Drawing.Point(194, 6)
+        Me.rbnUnit1000.Location = New System.Drawing.Point(165, 6)
         Me.rbnUnit1000.Name = "rbnUnit1000"
         Me.rbnUnit1000.Size = New System.Drawing.Size(75, 16)
         Me.rbnUnit1000.TabIndex = 2
@@ -804,7 +804,7 @@ Partial Class FormOpenSikaku
         'rbnUnit100
         '
         Me.rbnUnit100.AutoSize = True
-        Me.rbnUnit100.Location = New System.Drawing.Point(275, 6)
+        Me.rbnUnit100.Location = New System.Drawing.Point(260, 6)
         Me.rbnUnit100.Name = "rbnUnit100"
         Me.rbnUnit100.Size = New System.Drawing.Size(67, 16)
         Me.rbnUnit100.TabIndex = 3
@@ -818,7 +818,7 @@ Partial Class FormOpenSikaku
         Me.Panel4.Controls.Add(Me.rbnNoNC)
         Me.Panel4.Location = New System.Drawing.Point(625, 49)
         Me.Panel4.Name = "Panel4"
-        Me.Panel4.Size = New System.Drawing.Size(151, 31)
+        Me.Panel4.Size = New System.Drawing.Size(200, 31)
         Me.Panel4.TabIndex = 14
         '
         'rbnNC
@@ -834,7 +834,7 @@ Partial Class FormOpenSikaku
         'rbnNoNC
         '
         Me.rbnNoNC.AutoSize = True
-        Me.rbnNoNC.Location = New System.Drawing.Point(88, 6)
+        Me.rbnNoNC.Location = New System.Drawing.Point(110, 6)
         Me.rbnNoNC.Name = "rbnNoNC"
         Me.rbnNoNC.Size = New System.Drawing.Size(54, 16)
         Me.rbnNoNC.TabIndex = 1
@@ -843,7 +843,7 @@ Partial Class FormOpenSikaku
         '
         'btnRead
         '
-        Me.btnRead.Location = New System.Drawing.Point(823, 47)
+        Me.btnRead.Location = New System.Drawing.Point(850, 47)
         Me.btnRead.Name = "btnRead"
         Me.btnRead.Size = New System.Drawing.Size(123, 33)
         Me.btnRead.TabIndex = 15
