@@ -52,4 +52,64 @@ Public Class MenuTests
         End Using
         f.Close()
     End Sub
+    ' Opens the menu on the given Language.ini and Parameter.ini beside the program.
+    Private Shared Function OpenMenu(language As String) As FormMain
+        File.WriteAllText(Application.StartupPath & "\Language.ini", language)
+        File.WriteAllLines(Application.StartupPath & "\Parameter.ini", {"ed", "7000", "6000", "3000", "0.5", "0.25", "50", "80"})
+        Dim f As New FormMain
+        f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub StartReadsTheSettingsAndEndWritesThemBack()
+        Dim f As FormMain = OpenMenu("ENGLISH" & vbCrLf & "OFF")
+        Assert.True(CommonModule.English)
+        Assert.False(f.btnEnglish.Visible)
+        Assert.Equal("RECTANGLE", f.btnSikaku.Text)
+        Assert.Equal({7000, 6000, 3000}, {DispModule.FastX, DispModule.FastY, DispModule.FastZ})
+        Assert.Equal({0.5, 0.25}, {DispModule.G00Hosei, DispModule.G01Hosei})
+        Assert.Equal({"ed", "50", "80"}, {CommonModule.UseEditor, CStr(CommonModule.StdHi), CStr(CommonModule.MaxHi)})
+        DispModule.FastX = 9000
+        ' END closes the menu (and then ends the application, which a test can't): closing writes.
+        f.Close()
+        Assert.Equal({"ed", "9000", "6000", "3000", "0.5", "0.25", "50", "80"}, File.ReadAllLines(Application.StartupPath & "\Parameter.ini"))
+        CommonModule.English = False
+    End Sub
+
+    <Fact>
+    Public Sub LanguageButtonRelabelsTheMenuAndTheFormsOpenInIt()
+        Dim f As FormMain = OpenMenu("JAPANESE" & vbCrLf & "ON")
+        Assert.Equal("English", f.btnEnglish.Text)
+        Assert.Equal("４角穴", f.btnSikaku.Text)
+        f.btnEnglish.PerformClick()
+        Assert.Equal("Japanese", f.btnEnglish.Text)
+        Assert.Equal("RECTANGLE", f.btnSikaku.Text)
+        Dim s As New FormSet
+        s.Show()
+        Assert.Equal("Parameter Set", s.Text)
+        s.Dispose()
+        f.btnEnglish.PerformClick()
+        Assert.Equal("４角穴", f.btnSikaku.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MachiningButtonsMeetTheLicenceCheckAndTheLinkOpensTheNews()
+        Dim f As FormMain = OpenMenu("JAPANESE" & vbCrLf & "ON")
+        Using d As New Dialogs
+            f.btnSikaku.PerformClick()
+            f.btnNcDisp.PerformClick()
+            Assert.Equal({"このパソコンのライセンスではありません。", "このパソコンのライセンスではありません。"}, d.Messages.ToArray())
+        End Using
+        Assert.Empty(Application.OpenForms.OfType(Of FormSikakuana)())
+        Assert.Empty(Application.OpenForms.OfType(Of FormNCdisp)())
+
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
+        Dim web As FormWeb = Application.OpenForms.OfType(Of FormWeb)().Single()
+        Assert.Equal(f.LinkLabel1.Text, web.Address)
+        web.Close()
+        f.Close()
+    End Sub
 End Class
