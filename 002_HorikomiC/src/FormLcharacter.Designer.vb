@@ -481,6 +481,7 @@ Partial Class FormLcharacter
         '
         'TextZ
         '
+        Me.TextZ.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.TextZ.Location = New System.Drawing.Point(828, 330)
         Me.TextZ.Name = "TextZ"
         Me.TextZ.Size = New System.Drawing.Size(69, 19)
@@ -919,6 +920,7 @@ Partial Class FormLcharacter
         '
         'TextA
         '
+        Me.TextA.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.TextA.Location = New System.Drawing.Point(903, 330)
         Me.TextA.Name = "TextA"
         Me.TextA.Size = New System.Drawing.Size(69, 19)

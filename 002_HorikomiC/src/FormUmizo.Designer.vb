@@ -689,15 +689,17 @@ Partial Class FormUmizo
         '
         'Label4
         '
-        Me.Label4.Location = New System.Drawing.Point(3, 4)
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(3, 6)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(119, 16)
+        Me.Label4.Size = New System.Drawing.Size(89, 12)
         Me.Label4.TabIndex = 0
         Me.Label4.Text = "小数点がない時"
         '
         'rbnUnit1
         '
-        Me.rbnUnit1.Location = New System.Drawing.Point(137, 6)
+        Me.rbnUnit1.AutoSize = True
+        Me.rbnUnit1.Location = New System.Drawing.Point(100, 6)
         Me.rbnUnit1.Name = "rbnUnit1"
         Me.rbnUnit1.Size = New System.Drawing.Size(51, 16)
         Me.rbnUnit1.TabIndex = 1
@@ -706,7 +708,8 @@ Partial Class FormUmizo
         '
         'rbnUnit1000
         '
-        Me.rbnUnit1000.Location = New System.Drawing.Point(194, 6)
+        Me.rbnUnit1000.AutoSize = True
+        Me.rbnUnit1000.Location = New System.Drawing.Point(165, 6)
         Me.rbnUnit1000.Name = "rbnUnit1000"
         Me.rbnUnit1000.Size = New System.Drawing.Size(75, 16)
         Me.rbnUnit1000.TabIndex = 2
@@ -715,7 +718,8 @@ Partial Class FormUmizo
         '
         'rbnUnit100
         '
-        Me.rbnUnit100.Location = New System.Drawing.Point(275, 6)
+        Me.rbnUnit100.AutoSize = True
+        Me.rbnUnit100.Location = New System.Drawing.Point(268, 6)
         Me.rbnUnit100.Name = "rbnUnit100"
         Me.rbnUnit100.Size = New System.Drawing.Size(67, 16)
         Me.rbnUnit100.TabIndex = 3

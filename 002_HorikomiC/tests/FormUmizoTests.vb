@@ -9,6 +9,7 @@ Public Class FormUmizoTests
         f.Show()
         CommonModule.Curdr = dir
         CommonModule.English = False
+        CommonModule.StdHi = 50 : CommonModule.MaxHi = 80    ' Parameter.ini's cutting widths
         f.btnClear.PerformClick()
         Dim boxes() As TextBox = {f.txtDia, f.txtD, f.txtPitch, f.txtFeed, f.txtSpeed, f.txtD2, f.txtKaisu, f.txtFeed2,
                                   f.txtSpeed2, f.txtZrapid, f.txtRr, f.txtZFchange, f.txtRH, f.txtFH, f.txtYoko, f.txtTate}
@@ -24,12 +25,9 @@ Public Class FormUmizoTests
         Return f
     End Function
 
-    <Fact>
-    Public Sub StartWritesRoughingFinishAndCheckPrograms()
-        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        CommonModule.StdHi = 50 : CommonModule.MaxHi = 80    ' Parameter.ini's cutting widths
-        Dim f As FormUmizo = OpenFilled(dir)
-        ' Tate 30 > 2 × diameter + 1, so START asks about the island in Dialog4kaku: accept (all).
+    ' Clicks START; as Tate 30 > 2 × diameter + 1, START asks about the island in Dialog4kaku:
+    ' accept (all).
+    Private Sub Start(f As FormUmizo)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each d As Dialog4kaku In Application.OpenForms.OfType(Of Dialog4kaku)().ToList()
@@ -37,11 +35,22 @@ Public Class FormUmizoTests
                                Next
                            End Sub
         t.Start()
+        f.btnExe.PerformClick()
+        t.Dispose()
+    End Sub
+
+    Private Function NewDir() As String
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+    End Function
+
+    <Fact>
+    Public Sub StartWritesRoughingFinishAndCheckPrograms()
+        Dim dir As String = NewDir()
+        Dim f As FormUmizo = OpenFilled(dir)
         Using d As New Dialogs
-            f.btnExe.PerformClick()
+            Start(f)
             Assert.Contains("完了！", d.Messages)
         End Using
-        t.Dispose()
         f.Close()
         Dim rough As String = File.ReadAllText(Path.Combine(dir, "R.nc"))
         ' Outer pass: start at the slot's open end, X10 + 45, Y20 + 15 - 6; arc round the point.
@@ -56,7 +65,7 @@ Public Class FormUmizoTests
 
     <Fact>
     Public Sub BlankEntryIsRefused()
-        Dim dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim dir As String = NewDir()
         Dim f As FormUmizo = OpenFilled(dir)
         f.txtPitch.Text = ""
         Using d As New Dialogs
@@ -65,6 +74,96 @@ Public Class FormUmizoTests
         End Using
         f.Close()
         Assert.False(File.Exists(Path.Combine(dir, "R.nc")))
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub PreviewsDrawOutlineAndToolPath()
+        Dim dir As String = NewDir()
+        Using f As FormUmizo = OpenFilled(dir), d As New Dialogs
+            Start(f)
+            ' The program's path in cyan (File10), the slot's outline in magenta (File9).
+            For Each b As Button In {f.BtnDisp, f.BtnDisp2, f.btnKakunin}
+                Dim px() As Integer = FormJobs.Shown(Of FormGraphCircle, Integer())(b, Function(g) {FormJobs.Pixels(g.PictureBox1, Color.Cyan), FormJobs.Pixels(g.PictureBox1, Color.Magenta)})
+                Assert.True(px(0) > 0 And px(1) > 0, b.Name)
+            Next
+        End Using
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub TimeShowsTheEstimateOfEachProgram()
+        Dim dir As String = NewDir()
+        DispModule.FastX = 5000 : DispModule.FastY = 5000 : DispModule.FastZ = 2000
+        DispModule.G00Hosei = 0 : DispModule.G01Hosei = 0
+        Using f As FormUmizo = OpenFilled(dir), d As New Dialogs
+            Start(f)
+            For Each p In {(f.BtnTimeA, "R.nc"), (f.BtnTimeS, "F.nc")}
+                Dim shown As String = FormJobs.Shown(Of FormNcTime, String)(p.Item1, Function(t) t.LblFile.Text & " " & t.LblTotal.Text)
+                Assert.Equal(0, DispModule.GetNcTime(dir & "\" & p.Item2))
+                Assert.Equal(p.Item2 & " " & TimeSpan.FromSeconds(Math.Round(DispModule.TotalTime)).ToString("h\:mm\:ss"), shown)
+            Next
+        End Using
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub PointListIsWrittenReadBackAndFilled()
+        Dim dir As String = NewDir()
+        Using f As FormUmizo = OpenFilled(dir), d As New Dialogs
+            f.DataGridView1.Rows.Add(-20.5, 7.0, -1.0, 45.0)
+            d.FileName = Path.Combine(dir, "pts.txt")
+            f.btnWrite.PerformClick()
+            Assert.Equal({"10 20 0 0", "-20.5 7 -1 45"}, File.ReadAllLines(d.FileName))
+            f.btnClear.PerformClick()
+            f.rbnUnit1.Checked = True : f.rbnNoNC.Checked = True
+            f.btnRead.PerformClick()
+            ' A row inserted above the first, filled in; then one Z and angle into every row.
+            f.DataGridView1.CurrentCell = f.DataGridView1(0, 0)
+            f.btnInsert.PerformClick()
+            f.DataGridView1(1, 0).Value = 5.0
+            f.TextZ.Text = "-3" : f.TextA.Text = "30"
+            f.btnInputZ.PerformClick()
+            Assert.Equal({"2 件読み込みました。", "データは 3 行です。"}, d.Messages)
+            Dim rows = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value)))
+            Assert.Equal({"0 5 -3 30", "10 20 -3 30", "-20.5 7 -3 30"}, rows)
+        End Using
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub EditOpensEachProgramInTheEditor()
+        Dim dir As String = NewDir()
+        Dim log As String = FormJobs.EditorLog(dir)
+        Using f As FormUmizo = OpenFilled(dir)
+            For Each p In {(f.btnEditR, "R.nc"), (f.btnEditF, "F.nc"), (f.btnEditC, "C.nc")}
+                File.Delete(log)
+                p.Item1.PerformClick()
+                Assert.Equal(dir & "\" & p.Item2, FormJobs.Edited(log))
+            Next
+        End Using
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub EntriesAreKeptOnClosingAndReadOnOpening()
+        Dim dir As String = NewDir()
+        Try
+            Dim f As FormUmizo = OpenFilled(dir)
+            f.txtRr.Text = "5.5"
+            f.rbnUnit1000.Checked = True : f.rbnRapid.Checked = True
+            CommonModule.Curdr = Application.StartupPath   ' closing writes into Curdr, Load reads here
+            f.Close()
+            Using g As New FormUmizo
+                g.Show()
+                Assert.Equal({"5.5", dir, "C.nc"}, {g.txtRr.Text, g.txtDir.Text, g.txtFile3.Text})
+                Assert.True(g.rbnUnit1000.Checked And g.rbnRapid.Checked And g.RdoBtnNo.Checked)
+                Assert.Equal(20.0, g.DataGridView1(1, 0).Value)
+            End Using
+        Finally
+            File.Delete(Application.StartupPath & "\Umizo.ini")
+            File.Delete(Application.StartupPath & "\UmizoData.ini")
+        End Try
         Directory.Delete(dir, True)
     End Sub
 
