@@ -884,6 +884,7 @@ Partial Class FormOpenSikaku
         '
         'TextZ
         '
+        Me.TextZ.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.TextZ.Location = New System.Drawing.Point(828, 327)
         Me.TextZ.Name = "TextZ"
         Me.TextZ.Size = New System.Drawing.Size(69, 19)
@@ -891,6 +892,7 @@ Partial Class FormOpenSikaku
         '
         'TextA
         '
+        Me.TextA.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.TextA.Location = New System.Drawing.Point(903, 327)
         Me.TextA.Name = "TextA"
         Me.TextA.Size = New System.Drawing.Size(69, 19)
