@@ -169,6 +169,7 @@ Partial Public Class FormOpenSikaku
         ' Example: Yoko 20, CutR 5 and remainder 0.2 give YokoX 25.2. With Tate 30, Xt is 25.2,
         ' and StdHaba 6 gives 4 passes of 6.3, so CenFlag is 0 with two rings.
         YokoX = Yoko + CutR + NokosiR
+        If SimaKakou <> 1 Then Exit Sub
 
         Dim Xt As Double
         ' Rings shrink length and width by the same amount, so the smaller dimension decides how

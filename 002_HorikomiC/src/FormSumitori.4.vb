@@ -299,8 +299,7 @@ Partial Public Class FormSumitori
             ssw.WriteLine("M01")
             ssw.WriteLine("M03")
             If Apr2 = 0 Then
-                ssw.WriteLine("G01X" & Format(Xv + Tx(4), "0.000") & "Y" & Format(Yv + Ty(4), "0.000") & _
-                                                "I" & Format(Tx(2) - Tx(3), "0.000") & "J" & Format(Ty(2) - Ty(3), "0.000"))
+                ssw.WriteLine("G01X" & Format(Xv + Tx(4), "0.000") & "Y" & Format(Yv + Ty(4), "0.000"))
             Else
                 ssw.WriteLine("G01X" & Format(Xv + Tx(3), "0.000") & "Y" & Format(Yv + Ty(3), "0.000"))
                 ssw.WriteLine("G03X" & Format(Xv + Tx(4), "0.000") & "Y" & Format(Yv + Ty(4), "0.000") & _

@@ -9,6 +9,7 @@ Partial Public Class FormUmizo
     ''' </summary>
     Private Sub HonsuCalc(ByVal NokosiR As Double)
         YokoX = Yoko + CutR + NokosiR
+        If SimaKakou <> 1 Then Exit Sub
         Dim j As Integer
         Dim TateWork As Double
         TateWork = Tate

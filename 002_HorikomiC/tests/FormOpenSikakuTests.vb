@@ -29,12 +29,14 @@ Public Class FormOpenSikakuTests
     End Function
 
     ' Clicks START; the pocket is wide enough for the island dialog: answer it with its defaults
-    ' (all, 5/8).
-    Private Shared Sub Start(f As FormOpenSikaku)
+    ' (all, 5/8), or outside only.
+    Private Shared Sub Start(f As FormOpenSikaku, Optional outside As Boolean = False)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim dlg = Application.OpenForms.OfType(Of Dialog4kaku)().FirstOrDefault(Function(x) x.Visible)
-                               If dlg IsNot Nothing Then dlg.OK_Button.PerformClick()
+                               If dlg Is Nothing Then Return
+                               If outside Then dlg.RbtnSoto.Checked = True
+                               dlg.OK_Button.PerformClick()
                            End Sub
         t.Start()
         f.btnExe.PerformClick()
@@ -61,6 +63,23 @@ Public Class FormOpenSikakuTests
         Dim s As String = String.Join("|", File.ReadAllLines(dir & "\F.nc"))
         Assert.Contains("G01X40.000Y35.000|G01X16.000Y35.000|G03X15.000Y34.000I0.000J-1.000", s)
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub OutsideOnlyOnAFreshStartWritesTheOuterContour()
+        Dim dir As String = NewDir()
+        Dim f As FormOpenSikaku = Open(dir)
+        CommonModule.StdHaba = 0    ' as at the program's start: only 全面加工 sets it
+        Using d As New Dialogs
+            Start(f, True)
+            Assert.Equal({"データは 1 行です。", "完了！"}, d.Messages)
+        End Using
+        ' Tool centre 5.2 inside the walls: Y20 ± 14.8, closed end X10 + 5.2; corner R 6 - 5.2.
+        Dim r As String = String.Join("|", File.ReadAllLines(dir & "\R.nc"))
+        Assert.Contains("G01X40.000Y34.800Z-2.000|G01X16.000Y34.800|G03X15.200Y34.000I0.000J-0.800", r)
+        Assert.DoesNotContain("(-- INNER --)", r)
+        Assert.True(File.Exists(dir & "\F.nc") And File.Exists(dir & "\C.nc"))
         f.Dispose()
     End Sub
 

@@ -47,7 +47,10 @@ Public Class FormSumitoriTests
         Assert.Contains(String.Join(Environment.NewLine, "G00X20.000Y33.000", "G00Z2.000", "G01Z0.000", "(--- Z -2.000 ---)", "G01X22.000Y33.000Z-2.000", arc), rough)
         Assert.Contains("G01X22.000Y33.000Z-4.000", rough)
         Assert.Contains(String.Join(Environment.NewLine, "G01Z-4.000", "( 1 TIMES )", "G01X22.000Y33.000", arc), File.ReadAllText(dir & "\F.nc"))
-        Assert.Contains(String.Join(Environment.NewLine, "M01", "M03"), File.ReadAllText(dir & "\C.nc"))
+        ' No approach arc (AprR 0): the check program goes straight to point 4, a G01 with no I or J.
+        Dim check() As String = File.ReadAllLines(dir & "\C.nc")
+        Assert.Contains("M01|M03|G01X22.000Y33.000|", String.Join("|", check))
+        Assert.DoesNotContain(check, Function(l) l.StartsWith("G01") And (l.Contains("I") Or l.Contains("J")))
         Directory.Delete(dir, True)
     End Sub
 

@@ -64,6 +64,26 @@ Public Class FormUmizoTests
     End Sub
 
     <Fact>
+    Public Sub SmallSlotOnAFreshStartWritesTheOuterContour()
+        Dim dir As String = NewDir()
+        Dim f As FormUmizo = OpenFilled(dir)
+        f.txtTate.Text = "20"           ' not above 2 × diameter + 1: no island dialog
+        CommonModule.StdHaba = 0        ' as at the program's start: only 全面加工 sets it
+        Using d As New Dialogs
+            f.btnExe.PerformClick()
+            Assert.Contains("完了！", d.Messages)
+        End Using
+        f.Close()
+        ' Tool centre 5.5 inside the walls at Y20 ± 10 and the open end X10 + 60 - 10; the end arc
+        ' R 4.5 about the point.
+        Dim rough As String = String.Join("|", File.ReadAllLines(Path.Combine(dir, "R.nc")))
+        Assert.Contains("G01X60.000Y24.500Z-2.000|G01X10.000Y24.500|G03X10.000Y15.500I0.000J-4.500", rough)
+        Assert.True(File.Exists(Path.Combine(dir, "F.nc")))
+        Assert.Contains("M01", File.ReadAllText(Path.Combine(dir, "C.nc")))
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
     Public Sub BlankEntryIsRefused()
         Dim dir As String = NewDir()
         Dim f As FormUmizo = OpenFilled(dir)
