@@ -3,7 +3,7 @@
 ''' </summary>
 Public Class Area
     Public Xmin, Ymin, Zmin, Xmax, Ymax, Zmax As Double
-    Public Count As Integer
+    Private Count As Integer
 
     Public Sub clear()
         Count = 0

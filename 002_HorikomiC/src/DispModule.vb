@@ -38,7 +38,7 @@ Module DispModule
         Dim m(9), r(9) As Double
         vm = New Double() {0, 1, 0, 0, 0, 1, 0, 0, 0, 1}
         For k As Integer = 1 To 6
-            If k > UBound(ia) OrElse ia(k) < 1 Or ia(k) > 3 Then Exit For
+            If ia(k) < 1 Or ia(k) > 3 Then Exit For
             Dim c As Double = Math.Cos(ang(k) * Math.PI / 180)
             Dim s As Double = Math.Sin(ang(k) * Math.PI / 180)
             If ia(k) = 1 Then
@@ -99,7 +99,11 @@ Module DispModule
     ''' <summary>The extent of a's points as seen through the view rotation.</summary>
     Public Sub MaxMinArea(ByVal a As Area)
         For k As Integer = 0 To 7
-            Dim v() As Double = View(If((k And 1) = 0, a.Xmin, a.Xmax), If((k And 2) = 0, a.Ymin, a.Ymax), If((k And 4) = 0, a.Zmin, a.Zmax))
+            Dim x As Double = a.Xmin, y As Double = a.Ymin, z As Double = a.Zmin
+            If (k And 1) <> 0 Then x = a.Xmax
+            If (k And 2) <> 0 Then y = a.Ymax
+            If (k And 4) <> 0 Then z = a.Zmax
+            Dim v() As Double = View(x, y, z)
             For i As Integer = 1 To 3
                 If k = 0 OrElse v(i) < Vmin(i) Then Vmin(i) = v(i)
                 If k = 0 OrElse v(i) > Vmax(i) Then Vmax(i) = v(i)
@@ -133,8 +137,10 @@ Module DispModule
         Dim lo(3), hi(3) As Double
         lo(1) = a.Xmin : lo(2) = a.Ymin : lo(3) = a.Zmin
         hi(1) = a.Xmax : hi(2) = a.Ymax : hi(3) = a.Zmax
-        Dim u As Integer = If(type = 3, 2, 1)       '横方向の軸
-        Dim w As Integer = If(type = 1, 2, 3)       '縦方向の軸
+        Dim u As Integer = 1        '横方向の軸
+        Dim w As Integer = 3        '縦方向の軸
+        If type = 3 Then u = 2
+        If type = 1 Then w = 2
         For i As Integer = 1 To 3
             lo(i) = Math.Floor(Math.Min(lo(i), 0) / pitch) * pitch
             hi(i) = Math.Ceiling(Math.Max(hi(i), 0) / pitch) * pitch
@@ -168,7 +174,9 @@ Module DispModule
         Dim L As Double = 40 / Scal
         Dim names() As String = {"X", "Y", "Z"}
         For i As Integer = 0 To 2
-            Dim e As PointF = Scr(If(i = 0, L, 0), If(i = 1, L, 0), If(i = 2, L, 0))
+            Dim p(3) As Double
+            p(i + 1) = L
+            Dim e As PointF = Scr(p(1), p(2), p(3))
             grp.DrawLine(pen, Scr(0, 0, 0), e)
             grp.DrawString(names(i), SystemFonts.DefaultFont, New SolidBrush(pen.Color), e)
         Next
@@ -232,8 +240,9 @@ Module DispModule
         Dim s As PointF = Scr(c(1), c(2), c(3)), e As PointF = Scr(c(4), c(5), c(6))
         grp.DrawLine(myPen, s, e)
         Dim a As Double = Math.Atan2(e.Y - s.Y, e.X - s.X)
-        For Each d As Double In {0.4, -0.4}
-            grp.DrawLine(myPen, e, New PointF(CSng(e.X - 10 * Math.Cos(a + d)), CSng(e.Y - 10 * Math.Sin(a + d))))
+        Dim d() As Double = {0.4, -0.4}
+        For i As Integer = 0 To 1
+            grp.DrawLine(myPen, e, New PointF(CSng(e.X - 10 * Math.Cos(a + d(i))), CSng(e.Y - 10 * Math.Sin(a + d(i)))))
         Next
     End Sub
 
@@ -271,6 +280,30 @@ Module DispModule
 
     '___________________________________ ＮＣ読み込み ___________________________________
 
+    ''' <summary>s without its comments in brackets.</summary>
+    Private Function NoComment(ByVal s As String) As String
+        Dim a As Integer = s.IndexOf("(")
+        Do While a >= 0 AndAlso s.IndexOf(")", a) >= 0
+            s = s.Remove(a, s.IndexOf(")", a) - a + 1)
+            a = s.IndexOf("(")
+        Loop
+        Return s
+    End Function
+
+    ''' <summary>The number's characters in s from index p: a sign, then digits and points.</summary>
+    Private Function NumRun(ByVal s As String, ByVal p As Integer) As String
+        Dim q As Integer = p
+        If q < s.Length AndAlso (s(q) = "+"c Or s(q) = "-"c) Then q = q + 1
+        Do While q < s.Length AndAlso ".0123456789".IndexOf(s(q)) >= 0
+            q = q + 1
+        Loop
+        Return s.Substring(p, q - p)
+    End Function
+
+    Private Function IsNum(ByVal s As String, ByRef d As Double) As Boolean
+        Return Double.TryParse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d)
+    End Function
+
     ''' <summary>
     ''' Reads an NC program into moves: each is {kind (0 rapid, 1 feed, 2 G02, 3 G03), start x y z,
     ''' end x y z, centre x y, radius, F, plunge (1 when a G01 moves Z alone)}. Starts at Pmd(1..3).
@@ -286,30 +319,33 @@ Module DispModule
             Return 1
         End Try
         For Each raw As String In lines
-            Dim s As String = Text.RegularExpressions.Regex.Replace(raw, "\([^)]*\)", "").Replace(" ", "").Replace(vbTab, "").ToUpper()
+            Dim s As String = NoComment(raw).Replace(" ", "").Replace(vbTab, "").ToUpper()
             If s = "" Or s = "%" Then Continue For
-            Dim words = Text.RegularExpressions.Regex.Matches(s, "([A-Z])([-+]?(\d+\.?\d*|\.\d+))")
-            If String.Concat(words.Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Value)) <> s Then Return 1
-            Dim w As New Dictionary(Of Char, Double)
+            ' The words' values: X Y Z I J F in w(1..6), has(k) where given.
+            Dim w(6) As Double, has(6) As Boolean
             Dim g92 As Boolean = False, dwell As Boolean = False
-            For Each m As Text.RegularExpressions.Match In words
-                Dim val As Double = Double.Parse(m.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)
-                Dim ch As Char = m.Groups(1).Value(0)
-                If ch = "G"c Then
+            Dim p As Integer = 0
+            Do While p < s.Length
+                Dim num As String = NumRun(s, p + 1)
+                Dim val As Double
+                If s(p) < "A"c Or s(p) > "Z"c OrElse Not IsNum(num, val) Then Return 1
+                Dim k As Integer = "GXYZIJF".IndexOf(s(p))
+                If k = 0 Then
                     Select Case CInt(val)
                         Case 0 To 3 : mode = CInt(val)
                         Case 4 : dwell = True
                         Case 92 : g92 = True
                     End Select
-                Else
-                    w(ch) = val
+                ElseIf k > 0 Then
+                    w(k) = val : has(k) = True
                 End If
-            Next
-            If w.ContainsKey("F"c) Then f = w("F"c)
+                p = p + 1 + num.Length
+            Loop
+            If has(6) Then f = w(6)
             Dim e() As Double = CType(pos.Clone(), Double())
             Dim moved As Boolean = False
             For i As Integer = 1 To 3
-                If w.ContainsKey("XYZ"(i - 1)) Then e(i) = w("XYZ"(i - 1)) : moved = True
+                If has(i) Then e(i) = w(i) : moved = True
             Next
             If g92 Then
                 pos = e
@@ -319,8 +355,8 @@ Module DispModule
                 movf2(3, pos, 1, mv, 1)
                 movf2(3, e, 1, mv, 4)
                 If mode >= 2 Then
-                    mv(7) = pos(1) + If(w.ContainsKey("I"c), w("I"c), 0)
-                    mv(8) = pos(2) + If(w.ContainsKey("J"c), w("J"c), 0)
+                    mv(7) = pos(1) + w(4)
+                    mv(8) = pos(2) + w(5)
                     mv(9) = Math.Sqrt((pos(1) - mv(7)) ^ 2 + (pos(2) - mv(8)) ^ 2)
                 End If
                 mv(10) = f
@@ -335,7 +371,8 @@ Module DispModule
     ''' <summary>
     ''' Turns the NC program into File10 under Curdr in File9's record format: 1012 rapid, 1011
     ''' feed, -9988 arc, and a 1014 circle of radius toolR where the tool plunges. Each end point
-    ''' goes into Area1. Returns 0, or 1 when the program can't be read.
+    ''' goes into Area1, and an arc's centre plus and minus its radius. Returns 0, or 1 when the
+    ''' program can't be read.
     ''' </summary>
     Public Function ncplotC(ByVal path As String, Optional ByVal toolR As Double = 0) As Integer
         Dim moves As New List(Of Double())
@@ -345,6 +382,8 @@ Module DispModule
             If m(0) >= 2 Then
                 Ssw.WriteLine("-9988")
                 Ssw.WriteLine(m(7) & " " & m(8) & " " & m(9) & " " & m(0) & " " & m(1) & " " & m(2) & " " & m(3) & " " & m(4) & " " & m(5) & " " & m(6))
+                Area1.pnt(m(7) - m(9), m(8) - m(9), m(6))
+                Area1.pnt(m(7) + m(9), m(8) + m(9), m(6))
             Else
                 Ssw.WriteLine(If(m(0) = 0, "1012", "1011"))
                 Ssw.WriteLine(m(1) & " " & m(2) & " " & m(3) & " " & m(4) & " " & m(5) & " " & m(6))
@@ -368,15 +407,21 @@ Module DispModule
     ''' a line that gives no number.
     ''' </summary>
     Public Function GetData(ByVal unit As Double, ByVal NCflag As Integer, ByVal line As String, ByVal n As Integer, ByVal values() As Double) As Boolean
-        If line Is Nothing Then Return False
         Dim found As Boolean = False
         If NCflag = 1 Then
-            Dim letters As String = If(n = 8, "XYZAWHRF", "XYZAWHREF")
-            Dim s As String = Text.RegularExpressions.Regex.Replace(line, "\([^)]*\)", "").ToUpper()
-            For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(s, "([A-Z])\s*([-+]?(\d+\.?\d*|\.\d+))")
-                Dim k As Integer = letters.IndexOf(m.Groups(1).Value)
-                If k >= 0 And k < n Then
-                    values(k + 1) = UnitNum(m.Groups(2).Value, unit)
+            Dim letters As String
+            If n = 8 Then
+                letters = "XYZAWHRF"
+            Else
+                letters = "XYZAWHREF"
+            End If
+            Dim s As String = NoComment(line).ToUpper()
+            Dim d As Double
+            For p As Integer = 0 To s.Length - 1
+                Dim k As Integer = letters.IndexOf(s(p))
+                Dim num As String = NumRun(s.Substring(p + 1).TrimStart(), 0)
+                If k >= 0 And k < n AndAlso IsNum(num, d) Then
+                    values(k + 1) = UnitNum(num, unit)
                     found = True
                 End If
             Next
@@ -385,7 +430,7 @@ Module DispModule
             Dim d As Double
             For i As Integer = 1 To n
                 values(i) = 0
-                If i <= tokens.Length AndAlso Double.TryParse(tokens(i - 1), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) Then
+                If i <= tokens.Length AndAlso IsNum(tokens(i - 1), d) Then
                     values(i) = UnitNum(tokens(i - 1), unit)
                     found = True
                 End If
@@ -395,7 +440,8 @@ Module DispModule
     End Function
 
     Private Function UnitNum(ByVal s As String, ByVal unit As Double) As Double
-        Return Double.Parse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture) * If(s.Contains("."), 1, unit)
+        UnitNum = Double.Parse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
+        If Not s.Contains(".") Then UnitNum = UnitNum * unit
     End Function
 
     '___________________________________ 加工時間 ___________________________________

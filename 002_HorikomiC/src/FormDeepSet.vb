@@ -42,8 +42,15 @@ Public Class FormDeepSet
             Exit Sub
         End If
         ' Blank lines are dropped; DwellStr holds 20 lines (indexes 1 to 20).
-        Dim lines() As String = txtDwell.Lines.Where(Function(s) s.Trim() <> "").ToArray()
-        If lines.Length > 20 Then
+        Dim lines(txtDwell.Lines.Length) As String
+        Dim count As Integer = 0
+        For Each s As String In txtDwell.Lines
+            If s.Trim() <> "" Then
+                count = count + 1
+                lines(count) = s
+            End If
+        Next
+        If count > 20 Then
             If English Then
                 MsgBox("Up to 20 NC lines can be inserted.", , "Error!")
             Else
@@ -53,11 +60,19 @@ Public Class FormDeepSet
         End If
 
         DepthPich = CDbl(txtDepth.Text)
-        ZUpFlag = If(chkZup.Checked, 1, 0)
+        If chkZup.Checked Then
+            ZUpFlag = 1
+        Else
+            ZUpFlag = 0
+        End If
         Zup = CDbl(txtZup.Text)
-        DwellFlag = If(chkDwell.Checked, 1, 0)
-        ListCount = lines.Length
-        lines.CopyTo(DwellStr, 1)
+        If chkDwell.Checked Then
+            DwellFlag = 1
+        Else
+            DwellFlag = 0
+        End If
+        ListCount = count
+        Array.Copy(lines, 1, DwellStr, 1, count)
 
         DialogResult = System.Windows.Forms.DialogResult.OK
         Close()

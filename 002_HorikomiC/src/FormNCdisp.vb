@@ -51,7 +51,10 @@ Public Class FormNCdisp
         ListBox1.Items.Clear()
         ListBox2.Items.Clear()
         If txtDir.Text = "" OrElse Not Directory.Exists(txtDir.Text) Then Exit Sub
-        Dim names() As String = Directory.GetFiles(txtDir.Text).Select(Function(f) Path.GetFileName(f)).ToArray()
+        Dim names() As String = Directory.GetFiles(txtDir.Text)
+        For i As Integer = 0 To names.Length - 1
+            names(i) = Path.GetFileName(names(i))
+        Next
         Array.Sort(names)
         ListBox1.Items.AddRange(names)
         ListBox2.Items.AddRange(names)
@@ -113,7 +116,11 @@ Public Class FormNCdisp
             myPen.Width = 1
             For k As Integer = 1 To 2
                 If NcFile(k) <> "" AndAlso ncplotC(NcFile(k)) = 0 Then
-                    myPen.Color = If(k = 1, ColorNC1, ColorNC2)
+                    If k = 1 Then
+                        myPen.Color = ColorNC1
+                    Else
+                        myPen.Color = ColorNC2
+                    End If
                     myPenD.Color = myPen.Color
                     Call PlotFile(Curdr & "\File10", False)
                 End If

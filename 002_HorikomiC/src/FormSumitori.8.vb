@@ -323,12 +323,20 @@ Partial Public Class FormSumitori
         Dim frmshow As New FormNcTime
         If analysis(0) = False Then Return
         If Not File.Exists(FilePath) Then
-            If English Then MessageBox.Show("There is no Roughing NC file.", "Confirmation") Else MessageBox.Show("荒取りＮＣファイル名が存在しません。", "確認")
+            If English Then
+                MessageBox.Show("There is no Roughing NC file.", "Confirmation")
+            Else
+                MessageBox.Show("荒取りＮＣファイル名が存在しません。", "確認")
+            End If
             Return
         End If
         Pmd(3) = RapidZ
         If GetNcTime(FilePath) = 1 Then
-            If English Then MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation") Else MessageBox.Show("エラーがあるので実行できません。", "確認")
+            If English Then
+                MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation")
+            Else
+                MessageBox.Show("エラーがあるので実行できません。", "確認")
+            End If
             Return
         End If
         frmshow.LblFile.Text = txtFile.Text
@@ -339,12 +347,20 @@ Partial Public Class FormSumitori
         Dim frmshow As New FormNcTime
         If analysis(0) = False Then Return
         If Not File.Exists(FilePath2) Then
-            If English Then MessageBox.Show("There is no Finish NC file.", "Confirmation") Else MessageBox.Show("仕上ＮＣファイル名が存在しません。", "確認")
+            If English Then
+                MessageBox.Show("There is no Finish NC file.", "Confirmation")
+            Else
+                MessageBox.Show("仕上ＮＣファイル名が存在しません。", "確認")
+            End If
             Return
         End If
         Pmd(3) = RapidZ
         If GetNcTime(FilePath2) = 1 Then
-            If English Then MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation") Else MessageBox.Show("エラーがあるので実行できません。", "確認")
+            If English Then
+                MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation")
+            Else
+                MessageBox.Show("エラーがあるので実行できません。", "確認")
+            End If
             Return
         End If
         frmshow.LblFile.Text = txtFile2.Text

@@ -10,22 +10,16 @@ Public Class Line
         EPnt = New Pnt(x2, y2)
     End Sub
 
-    Public Property SP() As Pnt
+    Public ReadOnly Property SP() As Pnt
         Get
             Return SPnt
         End Get
-        Set(ByVal value As Pnt)
-            SPnt = value
-        End Set
     End Property
 
-    Public Property EP() As Pnt
+    Public ReadOnly Property EP() As Pnt
         Get
             Return EPnt
         End Get
-        Set(ByVal value As Pnt)
-            EPnt = value
-        End Set
     End Property
 
     ''' <summary>

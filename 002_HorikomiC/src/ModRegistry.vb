@@ -13,7 +13,6 @@ Module ModRegistry
 
     ''' <summary>The subkey opened for reading, or Nothing where it does not exist.</summary>
     Public Function OpenSKey(ByVal key As RegistryKey, ByVal path As String) As RegistryKey
-        If key Is Nothing Then Return Nothing
         Return key.OpenSubKey(path)
     End Function
 
@@ -28,7 +27,6 @@ Module ModRegistry
 
     ''' <summary>The value, Nothing when there is none.</summary>
     Public Function GetRegistry(ByVal key As RegistryKey, ByVal valueName As String) As Object
-        If key Is Nothing Then Return Nothing
         Return key.GetValue(valueName)
     End Function
 

@@ -73,11 +73,23 @@ Public Class DispModuleTests
         Assert.Equal({"1012", "0 0 10 10 0 10", "1011", "10 0 10 10 0 -1", "1014", "10 0 -1 3 1.0",
                       "-9988", "0 0 10 3 10 0 -1 0 10 -1", "1011", "0 10 -1 -5 10 -1", "-9999"},
                      File.ReadAllLines(Path.Combine(d, "File10")))
-        Assert.Equal(-5, DispModule.Area1.Xmin) : Assert.Equal(10, DispModule.Area1.Xmax)
+        ' The arc about (0, 0) puts its centre minus R 10 into the area too.
+        Assert.Equal(-10, DispModule.Area1.Xmin) : Assert.Equal(10, DispModule.Area1.Xmax)
         Assert.Equal(-1, DispModule.Area1.Zmin)
 
         Assert.Equal(1, DispModule.ncplotC(WriteNc(d, "G01X1.0 Y#2")))
         Assert.Equal(1, DispModule.ncplotC(Path.Combine(d, "none.nc")))
+    End Sub
+
+    <Fact>
+    Public Sub NcplotCFitsTheAreaToAFullCircle()
+        Dim d As String = TempDir()
+        CommonModule.Curdr = d
+        DispModule.Pmd(1) = 15 : DispModule.Pmd(2) = 0 : DispModule.Pmd(3) = 0
+        DispModule.Area1.clear()
+        Assert.Equal(0, DispModule.ncplotC(WriteNc(d, "G03X15.Y0I-15.J0")))
+        Dim a As Area = DispModule.Area1
+        Assert.Equal({-15.0, 15, -15, 15}, {a.Xmin, a.Xmax, a.Ymin, a.Ymax})
     End Sub
 
     <Fact>
