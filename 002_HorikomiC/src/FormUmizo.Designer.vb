@@ -280,6 +280,7 @@ Partial Class FormUmizo
         '
         'Label14
         '
+        Me.Label14.AutoSize = True
         Me.Label14.Location = New System.Drawing.Point(6, 153)
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(64, 16)
@@ -396,6 +397,7 @@ Partial Class FormUmizo
         '
         'Label24
         '
+        Me.Label24.AutoSize = True
         Me.Label24.Location = New System.Drawing.Point(186, 96)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(24, 16)
@@ -427,6 +429,7 @@ Partial Class FormUmizo
         '
         'Label28
         '
+        Me.Label28.AutoSize = True
         Me.Label28.Location = New System.Drawing.Point(9, 151)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(64, 16)
@@ -637,6 +640,7 @@ Partial Class FormUmizo
         '
         'Label41
         '
+        Me.Label41.AutoSize = True
         Me.Label41.Location = New System.Drawing.Point(497, 348)
         Me.Label41.Name = "Label41"
         Me.Label41.Size = New System.Drawing.Size(24, 16)
