@@ -300,6 +300,7 @@ Module DispModule
         Return s.Substring(p, q - p)
     End Function
 
+    ''' <summary>True where s is a number in the invariant culture; d takes its value.</summary>
     Private Function IsNum(ByVal s As String, ByRef d As Double) As Boolean
         Return Double.TryParse(s, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d)
     End Function
@@ -385,7 +386,11 @@ Module DispModule
                 Area1.pnt(m(7) - m(9), m(8) - m(9), m(6))
                 Area1.pnt(m(7) + m(9), m(8) + m(9), m(6))
             Else
-                Ssw.WriteLine(If(m(0) = 0, "1012", "1011"))
+                If m(0) = 0 Then
+                    Ssw.WriteLine("1012")
+                Else
+                    Ssw.WriteLine("1011")
+                End If
                 Ssw.WriteLine(m(1) & " " & m(2) & " " & m(3) & " " & m(4) & " " & m(5) & " " & m(6))
             End If
             If m(11) = 1 And toolR > 0 Then
@@ -419,10 +424,12 @@ Module DispModule
             Dim d As Double
             For p As Integer = 0 To s.Length - 1
                 Dim k As Integer = letters.IndexOf(s(p))
-                Dim num As String = NumRun(s.Substring(p + 1).TrimStart(), 0)
-                If k >= 0 And k < n AndAlso IsNum(num, d) Then
-                    values(k + 1) = UnitNum(num, unit)
-                    found = True
+                If k >= 0 And k < n Then
+                    Dim num As String = NumRun(s.Substring(p + 1).TrimStart(), 0)
+                    If IsNum(num, d) Then
+                        values(k + 1) = UnitNum(num, unit)
+                        found = True
+                    End If
                 End If
             Next
         Else
