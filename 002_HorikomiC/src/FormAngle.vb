@@ -28,8 +28,8 @@ Public Class FormAngle
         Dim YP As Double       '回転後の逆の軸
         Dim XP2 As Double      '回転後の逆向き軸
         Dim YP2 As Double      '回転後の同じ軸
-        ' Only empty text counts as blank, so spaces get past this check and reach CDbl.
-        If txtAngle.Text = "" Or txtY.Text = "" Or txtXP.Text = "" Then
+        ' Text that is not a number, including empty text or only spaces, counts as blank and never reaches CDbl.
+        If Not IsNumeric(txtAngle.Text) Or Not IsNumeric(txtY.Text) Or Not IsNumeric(txtXP.Text) Then
             If English = True Then
                 MsgBox("Fill out the Blank.", MsgBoxStyle.OkOnly, "Error!")
             Else
