@@ -43,6 +43,7 @@ Public Class FormGetCenter
         j = 0
 
         If txtBx1.Text <> "" And txtBy1.Text <> "" Then     ' 一つ目のコーナーxが入っていれば
+            If NotNumeric(txtBx1.Text, txtBy1.Text) Then Exit Sub
             X = CDbl(txtBx1.Text)
             Y = CDbl(txtBy1.Text)
             i = i + 1
@@ -50,6 +51,7 @@ Public Class FormGetCenter
         End If
 
         If txtBx2.Text <> "" And txtBy2.Text <> "" Then     ' ２つ目のコーナーxが入っていれば
+            If NotNumeric(txtBx2.Text, txtBy2.Text) Then Exit Sub
             X = CDbl(txtBx2.Text)
             Y = CDbl(txtBy2.Text)
             i = i + 1
@@ -57,6 +59,7 @@ Public Class FormGetCenter
         End If
 
         If txtBx3.Text <> "" And txtBy3.Text <> "" Then     ' 3つ目のコーナーxが入っていれば
+            If NotNumeric(txtBx3.Text, txtBy3.Text) Then Exit Sub
             X = CDbl(txtBx3.Text)
             Y = CDbl(txtBy3.Text)
             i = i + 1
@@ -64,6 +67,7 @@ Public Class FormGetCenter
         End If
 
         If txtBx4.Text <> "" And txtBy4.Text <> "" Then     ' 4つ目のコーナーxが入っていれば
+            If NotNumeric(txtBx4.Text, txtBy4.Text) Then Exit Sub
             X = CDbl(txtBx4.Text)
             Y = CDbl(txtBy4.Text)
             i = i + 1
@@ -91,6 +95,7 @@ Public Class FormGetCenter
             Exit Sub
         End If
 
+        If NotNumeric(txtAngle.Text, txtTate.Text, txtYoko.Text) Then Exit Sub
         Angle = CDbl(txtAngle.Text)                 ' 形状の回転角度
         ' Both -360 and 360 are accepted.
         If Angle < -360 Or Angle > 360 Then     ' 角度が範囲を超えていれば
@@ -192,4 +197,18 @@ Public Class FormGetCenter
     Private Sub Label17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label17.Click
 
     End Sub
+
+    Private Function NotNumeric(ByVal ParamArray texts() As String) As Boolean
+        For Each s As String In texts
+            If Not IsNumeric(s) Then
+                If English = True Then
+                    MsgBox("Input a Number.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 End Class
