@@ -69,6 +69,7 @@ Public Class FormGraphSumitori
         grp = PictureBox1.CreateGraphics '描画先の設定
 
         Call CirclePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -240,6 +241,7 @@ Public Class FormGraphSumitori
         ' spaces. A code of -9999 or the end of the file stops reading. Unknown codes are skipped
         ' together with their value line.
         Ssr = New StreamReader(Curdr & "\File9")
+        Try
 
         myPen.color = Color.Magenta
         myPen.width = 1
@@ -291,7 +293,9 @@ Public Class FormGraphSumitori
 
 
         Loop Until data Is Nothing
-        Ssr.Close()
+        Finally
+            Ssr.Close()
+        End Try
 
     End Sub
     Private Sub ncplot20()
@@ -305,6 +309,7 @@ Public Class FormGraphSumitori
         ' Uses the same record format as File9. Paths from this file are drawn in cyan, and myPenD
         ' is set to yellow here.
         Ssr = New StreamReader(Curdr & "\File10")
+        Try
 
         myPen.color = Color.Cyan
         myPen.width = 1
@@ -352,7 +357,9 @@ Public Class FormGraphSumitori
 
 
         Loop Until data Is Nothing
-        Ssr.Close()
+        Finally
+            Ssr.Close()
+        End Try
 
     End Sub
     Private Sub ToolXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolXY.Click
@@ -361,6 +368,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -372,6 +380,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolYZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolYZ.Click
@@ -384,6 +393,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView1.Click
@@ -398,6 +408,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView1a_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView1a.Click
         type = 1
@@ -409,6 +420,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
 
 
@@ -422,6 +434,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView3.Click
         type = 1
@@ -433,6 +446,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView3a_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView3a.Click
         type = 1
@@ -444,6 +458,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView4.Click
@@ -456,6 +471,7 @@ Public Class FormGraphSumitori
         Call rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolBtnCarline_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolBtnCarline.Click
@@ -467,6 +483,7 @@ Public Class FormGraphSumitori
         End If
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(0)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolBtnCentLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolBtnCentLine.Click
@@ -478,6 +495,7 @@ Public Class FormGraphSumitori
         End If
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -493,6 +511,7 @@ Public Class FormGraphSumitori
         grp = PictureBox1.CreateGraphics '描画先の設定
 
         Call CirclePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -519,6 +538,7 @@ Public Class FormGraphSumitori
 
         grp = PictureBox1.CreateGraphics '描画先の設定
         Call CirclePlot(0)
+        grp.Dispose()
     End Sub
 
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
@@ -600,9 +620,9 @@ Public Class FormGraphSumitori
             ' Uses the larger of the two box-to-picture ratios so the whole box fits. Example: for
             ' an 800x600 picture and a box from (100,100) to (300,250), Rx = Ry = 0.25, so Scal
             ' grows 4 times.
-            Rx = (Pos2.X - Pos1.X) / Pwidth
+            Rx = Math.Abs(Pos2.X - Pos1.X) / Pwidth
 
-            Ry = (Pos2.Y - Pos1.Y) / Pheight
+            Ry = Math.Abs(Pos2.Y - Pos1.Y) / Pheight
 
             If Rx > Ry Then
                 rr = Rx
@@ -629,6 +649,7 @@ Public Class FormGraphSumitori
 
             grp = PictureBox1.CreateGraphics() '描画先の設定
             Call CirclePlot(0)
+            grp.Dispose()
 
             ' startPoint と endPoint を初期化します。
             startPoint = New Point(0, 0)
