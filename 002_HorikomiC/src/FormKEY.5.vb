@@ -6,6 +6,7 @@ Partial Public Class FormKey
         Dim i As Integer
 
         Ssw = New StreamWriter(Curdr & "\File9")
+        Try
 
 
         Area1.clear()
@@ -66,10 +67,10 @@ Partial Public Class FormKey
                 ' below are still written at Zv and then at AftZ.
                 Ssw.WriteLine(Xv & " " & Yv & " " & AftZ & " " & CutA & " " & "1.0")
                 Kakudo(Tate, Yoko, CornerR, 0)               '' 角度の値が変わっているので再計算
-                Area1.pnt(Xv + xy3(1) - CutA, Yv + xy3(2) + CutA, AftZ)
-                Area1.pnt(Xv + xy6(1) - CutA, Yv + xy6(2) - CutA, AftZ)
-                Area1.pnt(Xv + xy7(1) + CutA, Yv + xy7(2) - CutA, AftZ)
-                Area1.pnt(Xv + xy10(1) + CutA, Yv + xy10(2) + CutA, AftZ)
+                Area1.pnt(Xv + xy3(1) - CutA, Yv + xy3(2) + CutA, Zv)
+                Area1.pnt(Xv + xy6(1) - CutA, Yv + xy6(2) - CutA, Zv)
+                Area1.pnt(Xv + xy7(1) + CutA, Yv + xy7(2) - CutA, Zv)
+                Area1.pnt(Xv + xy10(1) + CutA, Yv + xy10(2) + CutA, Zv)
                 Ssw.WriteLine("1011")
                 Ssw.WriteLine((Xv + xy10(1)) & " " & (Yv + xy10(2)) & " " & Zv & " " & (Xv + xy3(1)) & " " & (Yv + xy3(2)) & " " & Zv)
                 Ssw.WriteLine("1011")
@@ -95,7 +96,9 @@ Partial Public Class FormKey
 
         ' -9999 is the last record, written once after all rows.
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
 
     End Sub
 
@@ -109,6 +112,15 @@ Partial Public Class FormKey
                 MsgBox("There is no Value.", MsgBoxStyle.OkOnly, "Error!")
             Else
                 MsgBox("入力する値がありません。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Exit Sub
+        End If
+
+        If (TextZ.Text <> "" And Not IsNumeric(TextZ.Text)) Or (TextA.Text <> "" And Not IsNumeric(TextA.Text)) Then
+            If English Then
+                MsgBox("The value is not a number.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
             End If
             Exit Sub
         End If
@@ -165,6 +177,7 @@ Partial Public Class FormKey
         ' Only indices 1 to 4 are used, for X, Y, depth and angle. Index 0 is not read here.
         Dim Data(4) As Double
         Dim k As Integer
+        Dim k0 As Integer
         Dim Uf As Double
 
         '**************************************************
@@ -204,6 +217,7 @@ Partial Public Class FormKey
             ' Each added row is filled at index k, so k must match the index Rows.Add gives that
             ' row. k starts one below the current row count.
             k = DataGridView1.RowCount - 1
+            k0 = k
             Do
                 CurLine = Ssr.ReadLine         '' ファイルの読み込み
                 If CurLine Is Nothing Then Exit Do             '' 終端
@@ -222,13 +236,13 @@ Partial Public Class FormKey
             Loop
             Ssr.Close()
             If English Then
-                MsgBox(k & " lines are read.")
+                MsgBox((k - k0) & " lines are read.")
             Else
-                MsgBox(k & " 件読み込みました。")
+                MsgBox((k - k0) & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
 
@@ -386,7 +400,7 @@ Partial Public Class FormKey
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
-        Dim Swt As StreamWriter
+        Dim Swt As StreamWriter = Nothing
         Dim i As Integer
 
         Try
@@ -410,6 +424,7 @@ Partial Public Class FormKey
             Swt.Close()                             '' 出力ファイル閉じる
         Catch ex As Exception
             MsgBox(ex.Message)
+            If Swt IsNot Nothing Then Swt.Close()
         End Try
     End Sub
 End Class
