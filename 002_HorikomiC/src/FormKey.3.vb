@@ -229,6 +229,9 @@ Partial Public Class FormKey
             End If
 
         Catch ex As Exception
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -333,7 +336,7 @@ Partial Public Class FormKey
 
             swr.WriteLine("G00X" & Format(Xv, "0.000") & "Y" & Format(Yv, "0.000"))
 
-            kak = Pitch
+            kak = Math.Min(Pitch, RoughH)
 
             ' With ZFchange set, the tool rapids only to ZFchange above Zv and feeds the rest of
             ' the way down.
@@ -364,8 +367,8 @@ Partial Public Class FormKey
                 swr.WriteLine("G01X" & Format(Xv + xy2(1), "0.000") & "Y" & Format(Yv + xy2(2), "0.000"))
             End If
 
-            ' When Pitch exceeds RoughH the body never runs and only the LAST lap below is cut, at
-            ' Zv.
+            ' When Pitch exceeds RoughH the first step is limited to RoughH, so one lap runs at
+            ' RoughH.
             While kak <= RoughH
 
 
