@@ -134,7 +134,7 @@ Partial Public Class FormKey
             sw.WriteLine(txtFile3.Text)
             sw.Close()
 
-            Dim sw1 As New StreamWriter(Curdr & "\KeymizoData.ini")
+            Using sw1 As New StreamWriter(Curdr & "\KeymizoData.ini")
             Num2 = DataGridView1.RowCount
             For i As Integer = 0 To Num2 - 1
                 ' Xv to Av are reused as scratch values here, so their values change on closing.
@@ -151,6 +151,7 @@ Partial Public Class FormKey
                 sw1.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
             sw1.Close()
+            End Using
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "Keymizo.ini or KeymizoData.ini file is can't Write." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Error!")
@@ -304,7 +305,7 @@ Partial Public Class FormKey
     End Sub
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
-        Dim frm As New FormGraphCircle
+        Using frm As New FormGraphCircle
         ' When analysis(0) returns False, nothing is shown and this method gives no message.
         If analysis(0) = True Then   ' Falseの場合は中断
             If Not File.Exists(FilePath) Then
@@ -329,11 +330,12 @@ NextN1:
                 frm.ShowDialog()
             End If
         End If
+        End Using
     End Sub
 
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
-        Dim frm As New FormGraphCircle
+        Using frm As New FormGraphCircle
         If analysis(0) = True Then   ' Falseの場合は中断
             If Not File.Exists(FilePath2) Then
                 If English Then
@@ -356,11 +358,12 @@ NextN1:
                 frm.ShowDialog()
             End If
         End If
+        End Using
     End Sub
 
 
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim frm As New FormGraphCircle
+        Using frm As New FormGraphCircle
         If analysis(0) = True Then   ' Falseの場合は中断
             If Not File.Exists(FilePath3) Then
                 If English Then
@@ -384,6 +387,7 @@ NextN1:
                 frm.ShowDialog()
             End If
         End If
+        End Using
     End Sub
 
 
