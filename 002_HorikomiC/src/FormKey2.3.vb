@@ -201,6 +201,9 @@ Partial Public Class FormKey2
                 MessageBox.Show("完了！", "確認")
             End If
         Catch ex As Exception
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -313,7 +316,7 @@ Partial Public Class FormKey2
             Dim RoughHM As Double
             Dim ctc As Double
             Dim ctcj As Double
-            Dim PitchC As Double = Pitch
+            Dim PitchC As Double = Math.Min(Pitch, RoughH)
             Dim ZF As Double
 
             swr.WriteLine("G00X" & Format(Xv, "0.000") & "Y" & Format(Yv, "0.000"))
@@ -348,8 +351,8 @@ Partial Public Class FormKey2
                 swr.WriteLine("G01X" & Format(Xv + xy2(1), "0.000") & "Y" & Format(Yv + xy2(2), "0.000"))
             End If
 
-            ' Each lap ramps Z down on its first move. When RoughH is below Pitch the body
-            ' never runs, and only the LAST lap is cut, at Zv.
+            ' Each lap ramps Z down on its first move. When RoughH is below Pitch, PitchC
+            ' starts at RoughH so one descending lap reaches full depth.
             Do Until PitchC > RoughH
 
                 swr.WriteLine("(--- Z " & Format(Zv - PitchC, "0.000") & " ---)")
