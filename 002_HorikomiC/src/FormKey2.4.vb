@@ -193,7 +193,7 @@ Partial Public Class FormKey2
             sr.WriteLine(txtFile3.Text)
             sr.Close()
 
-            Dim sr2 As New System.IO.StreamWriter(Curdr & "\KeymizoData2.ini")
+            Dim rowLines As New System.Collections.Generic.List(Of String)
             ' Rows are saved in grid order until the first row whose columns 0, 1, 2, 4 and 5 are
             ' all zero. That row and every row after it are dropped. Columns 3, 6 and 7 are not
             ' part of the test. An empty cell converts to 0, so a blank row also ends the loop.
@@ -216,9 +216,14 @@ Partial Public Class FormKey2
 
                 ' One row per line: eight values in column order, separated by single spaces. The
                 ' loader splits on one space and needs all eight.
-                sr2.WriteLine(CStr(Xv) & " " & CStr(Yv) & " " & CStr(Zv) & " " & CStr(Av) & " " & CStr(Wv) & " " & CStr(Hv) & " " & CStr(Rv) & " " & CStr(Fv))
+                rowLines.Add(CStr(Xv) & " " & CStr(Yv) & " " & CStr(Zv) & " " & CStr(Av) & " " & CStr(Wv) & " " & CStr(Hv) & " " & CStr(Rv) & " " & CStr(Fv))
             Next
-            sr2.Close()
+            Using sr2 As New System.IO.StreamWriter(Curdr & "\KeymizoData2.ini")
+                For Each rowLine As String In rowLines
+                    sr2.WriteLine(rowLine)
+                Next
+                sr2.Close()
+            End Using
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "Keymizo2.ini or KeymizoData2.ini file is can't Write." & vbCrLf & ex.Message, , "Error!")
@@ -235,7 +240,7 @@ Partial Public Class FormKey2
         Try
             Dim i As Integer
             If System.IO.File.Exists(Curdr & "\Keymizo2.ini") Then
-                Dim sr As New System.IO.StreamReader(Curdr & "\Keymizo2.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\Keymizo2.ini")
                 txtDia.Text = sr.ReadLine
                 txtD.Text = sr.ReadLine
                 txtPitch.Text = sr.ReadLine
@@ -279,10 +284,11 @@ Partial Public Class FormKey2
                 txtFile2.Text = sr.ReadLine
                 txtFile3.Text = sr.ReadLine
                 sr.Close()
+                End Using
             End If
 
             If System.IO.File.Exists(Curdr & "\KeymizoData2.ini") Then
-                Dim sr2 As New System.IO.StreamReader(Curdr & "\KeymizoData2.ini")
+                Using sr2 As New System.IO.StreamReader(Curdr & "\KeymizoData2.ini")
                 Dim buf As String
                 Dim csvData() As String
                 ' i is the index of the row just added. This holds only while the grid has no data
@@ -308,6 +314,7 @@ Partial Public Class FormKey2
                     i = i + 1
                 Loop
                 sr2.Close()
+                End Using
             End If
 
             ' This sits inside the same Try, so the English texts are applied only when both files
