@@ -11,6 +11,7 @@ Partial Public Class FormKey2
     ''' </summary>
     Private Sub ZukeiPlot(ByVal CutA As Double, ByVal flag As Integer)
         Ssw = New StreamWriter(Curdr & "\File9")
+        Try
 
         Area1.clear()
         ' Num is the count last set by btnInputZ_Click, so filled rows past it are not drawn.
@@ -88,7 +89,9 @@ Partial Public Class FormKey2
 
         ' This end marker is written even when Num is 0.
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
     End Sub
 
     Private Sub btnInputZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputZ.Click
@@ -99,6 +102,17 @@ Partial Public Class FormKey2
                 MsgBox("There is no Value.", MsgBoxStyle.OkOnly, "Error!")
             Else
                 MsgBox("入力する値がありません。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Exit Sub
+        End If
+
+        If (TextZ.Text <> "" And Not IsNumeric(TextZ.Text)) Or (TextA.Text <> "" And Not IsNumeric(TextA.Text)) Or _
+         (TextW.Text <> "" And Not IsNumeric(TextW.Text)) Or (TextH.Text <> "" And Not IsNumeric(TextH.Text)) Or _
+         (TextR.Text <> "" And Not IsNumeric(TextR.Text)) Or (TextF.Text <> "" And Not IsNumeric(TextF.Text)) Then
+            If English = True Then
+                MsgBox("The value is not a number.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
             End If
             Exit Sub
         End If
@@ -207,6 +221,7 @@ Partial Public Class FormKey2
             ' Writing starts at index RowCount - 1 and moves down one row for each line GetData
             ' accepts. Lines it rejects are skipped.
             Dim cnt As Integer = DataGridView1.RowCount - 1
+            Dim cnt0 As Integer = cnt
             Do
                 s = Ssr.ReadLine
                 If s Is Nothing Then
@@ -231,15 +246,15 @@ Partial Public Class FormKey2
 
             Ssr.Close()
             If English = True Then
-                ' cnt includes the rows that were there before the import.
-                MsgBox(cnt & " lines are read.")
+                ' cnt - cnt0 counts only the rows added by this import.
+                MsgBox(cnt - cnt0 & " lines are read.")
             Else
-                MsgBox(cnt & " 件読み込みました。")
+                MsgBox(cnt - cnt0 & " 件読み込みました。")
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
 
