@@ -11,7 +11,7 @@ Partial Public Class FormKey2
             ' Cancelling returns before any file is opened.
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
             Dim row As Integer
-            Dim sw As New StreamWriter(SaveFileDialog1.FileName)
+            Using sw As New StreamWriter(SaveFileDialog1.FileName)
             Num2 = DataGridView1.RowCount
 
             For row = 0 To Num2 - 1
@@ -35,6 +35,7 @@ Partial Public Class FormKey2
             Next
 
             sw.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
