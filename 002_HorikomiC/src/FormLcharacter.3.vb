@@ -327,7 +327,7 @@ Partial Public Class FormLcharacter
                     tateLen = tateAry(Honsu + 1)
                     yokoLen = yokoAry(Honsu + 1)
                     corner = CornerAry(Honsu + 1)
-                    Kakudo(tateLen, yokoLen, corner, CutR)
+                    Kakudo(tateLen, yokoLen, corner, CutR2)
 
                     swf.WriteLine("G01X" + VB.Format(Xv + xy1(1), "0.000") + "Y" + VB.Format(Yv + xy1(2), "0.000"))         '1p
                     swf.WriteLine("G01X" + VB.Format(Xv + xy3(1), "0.000") + "Y" + VB.Format(Yv + xy3(2), "0.000"))  '3p
@@ -486,6 +486,7 @@ Partial Public Class FormLcharacter
             fw.Close()
             'LslotData.ini書き込み
             swd = New StreamWriter(Curdr & "\" & "LslotData.ini")
+            Try
             Dim ini As Int32
             'グリッドのデータを書き込み
             Num2 = DataGridView1.RowCount      '書き込みレコード数を取得
@@ -504,7 +505,9 @@ Partial Public Class FormLcharacter
                 swd.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
 
-            swd.Close()
+            Finally
+                swd.Close()
+            End Try
         Catch ex As Exception
             ' On any error a message is shown, but the form still closes.
             If English = True Then
