@@ -11,8 +11,8 @@ Partial Public Class FormLcharacter
 
         ' All reads and label changes share this Try. A failure partway through the .ini files
         ' jumps to the Catch, so the English captions below are not applied.
+        Dim sr As StreamReader = Nothing
         Try
-            Dim sr As StreamReader
             If File.Exists(Curdr & "\Lslot.ini") Then
 
                 'ファイルが存在している
@@ -184,6 +184,7 @@ Partial Public Class FormLcharacter
             End If
 
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
             If English Then
                 MsgBox(Curdr & "\Lslot.ini or \LslotData.ini can't read." & vbCrLf & ex.Message)
             Else
@@ -385,13 +386,18 @@ Partial Public Class FormLcharacter
         Dim sz As Double
         Dim sa As Double
 
-        If Not TextZ.Text = "" Then
-            sz = CDbl(TextZ.Text)
-        End If
+        Try
+            If Not TextZ.Text = "" Then
+                sz = CDbl(TextZ.Text)
+            End If
 
-        If Not TextA.Text = "" Then
-            sa = CDbl(TextA.Text)
-        End If
+            If Not TextA.Text = "" Then
+                sa = CDbl(TextA.Text)
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         Dim i As Integer
 
@@ -487,6 +493,7 @@ Partial Public Class FormLcharacter
             ' Writing starts at index RowCount - 1, and each accepted line adds one row and
             ' advances j. Rows already in the grid are kept, so this read appends to them.
             j = DataGridView1.RowCount() - 1 '行数
+            Dim j0 As Integer = j
 
             Do
                 sline = Ssr.ReadLine()
@@ -511,14 +518,14 @@ Partial Public Class FormLcharacter
             Ssr.Close()
 
             If English Then
-                MsgBox(j & " lines are read.")
+                MsgBox((j - j0) & " lines are read.")
             Else
-                MsgBox(j & " 件読み込みました。")
+                MsgBox((j - j0) & " 件読み込みました。")
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message) 'エラーメッセージ
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
 
         End Try
 
