@@ -88,7 +88,7 @@ Partial Public Class FormLcharacter
                 Exit Sub
             End If
 
-            Dim wr As New StreamWriter(SaveFileDialog1.FileName)
+            Using wr As New StreamWriter(SaveFileDialog1.FileName)
 
             Num2 = DataGridView1.RowCount
 
@@ -108,6 +108,7 @@ Partial Public Class FormLcharacter
             Next
 
             wr.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)
