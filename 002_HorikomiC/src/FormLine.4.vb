@@ -286,6 +286,7 @@ Partial Public Class FormLine
             If System.IO.File.Exists(Curdr & "\" & "LineOff.ini") Then
                 Dim sr As System.IO.StreamReader
                 sr = New System.IO.StreamReader(Curdr & "\" & "LineOff.ini") '読み込み用ファイルを開く
+                Using sr
                 txtDia.Text = sr.ReadLine
                 txtD.Text = sr.ReadLine
                 txtPitch.Text = sr.ReadLine
@@ -318,11 +319,13 @@ Partial Public Class FormLine
                 txtFile2.Text = sr.ReadLine
                 txtFile3.Text = sr.ReadLine
                 sr.Close()
+                End Using
             End If
 
             If System.IO.File.Exists(Curdr & "\" & "LineOffData.ini") Then
                 Dim sr As System.IO.StreamReader
                 sr = New System.IO.StreamReader(Curdr & "\" & "LineOffData.ini") '読み込み用ファイルを開く
+                Using sr
                 di = 0
                 Do
                     Allstr = sr.ReadLine            '一旦１行読み込む
@@ -340,6 +343,7 @@ Partial Public Class FormLine
                     di += 1
                 Loop
                 sr.Close()
+                End Using
             End If
             ' Only the English labels are set here; otherwise the labels keep their form values.
             If English = True Then
