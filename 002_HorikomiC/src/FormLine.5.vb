@@ -9,6 +9,7 @@ Partial Public Class FormLine
         ' Each record in File9 is a code line followed by its values, and the file ends with
         ' -9999; rows are drawn in the order they appear in the grid.
         Ssw = New StreamWriter(Curdr + "\File9")
+        Try
         Area1.clear() 'Draw Erase
         Dim Kabe As Integer
         Dim No As Integer = 1
@@ -66,7 +67,9 @@ Partial Public Class FormLine
             Next Kabe
         Next Cnt
         Ssw.WriteLine("-9999")
+        Finally
         Ssw.Close()
+        End Try
     End Sub
     '全入力
     Private Sub btnInputZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputZ.Click
@@ -84,8 +87,13 @@ Partial Public Class FormLine
             Exit Sub
         End If
 
-        If TextZ.Text <> "" Then MenV = CDbl(TextZ.Text)
-        If TextA.Text <> "" Then AngleV = CDbl(TextA.Text)
+        Try
+            If TextZ.Text <> "" Then MenV = CDbl(TextZ.Text)
+            If TextA.Text <> "" Then AngleV = CDbl(TextA.Text)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         Num = 0
         Num2 = DataGridView1.RowCount
@@ -180,7 +188,7 @@ Partial Public Class FormLine
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
             Exit Sub
         End Try
     End Sub
@@ -341,7 +349,7 @@ Partial Public Class FormLine
         Try
             SaveFileDialog1.FileName = "KonojiData"
             If SaveFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
-            Dim sw As StreamWriter = New StreamWriter(SaveFileDialog1.FileName)
+            Using sw As StreamWriter = New StreamWriter(SaveFileDialog1.FileName)
             Num2 = DataGridView1.RowCount
             ' Rows are written up to the first all-zero row, one row per line as X Y Z A separated
             ' by spaces.
@@ -354,6 +362,7 @@ Partial Public Class FormLine
                 sw.WriteLine(CStr(Xv) + " " + CStr(Yv) + " " + CStr(Zv) + " " + CStr(Av))
             Next Cnt
             sw.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub
