@@ -5,6 +5,7 @@ Imports HorikomiC_UserMath
 Public Class FormMain
 
     Private objMutex As Threading.Mutex
+    Private blnMutexOwned As Boolean = False
 
     Private Sub btnEnd_Click(sender As System.Object, e As System.EventArgs) Handles btnEnd.Click
 
@@ -15,8 +16,12 @@ Public Class FormMain
 
     End Sub
     Private Sub FormMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Parameter.ini is rewritten on every close. The line order here must match the reads in
-        ' FormMain_Load.
+        ' Parameter.ini is rewritten on every close of the copy that holds the mutex. The line order
+        ' here must match the reads in FormMain_Load.
+        If blnMutexOwned = False Then
+            objMutex.Close()
+            Exit Sub
+        End If
         Dim wkFile As New StreamWriter(Curdr + "\Parameter.ini")
         wkFile.WriteLine(UseEditor)
         wkFile.WriteLine(FastX)
@@ -44,7 +49,9 @@ Public Class FormMain
             End If
 
             Me.Close()
+            Exit Sub
         End If
+        blnMutexOwned = True
 
         '言語設定ファイル読み込み
         Try
