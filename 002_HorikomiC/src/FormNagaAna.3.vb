@@ -256,6 +256,9 @@ Partial Public Class FormNagaAna
         Catch ex As Exception
             ' Any failure in the file-writing steps above ends up here, and the later passes are
             ' not written.
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
