@@ -270,7 +270,7 @@ Partial Public Class FormNagaAna
             swd.Close()
 
             Dim k As Integer
-            Dim sw As StreamWriter = New StreamWriter(Curdr + "\NagaanaData.ini")
+            Using sw As StreamWriter = New StreamWriter(Curdr + "\NagaanaData.ini")
             Num2 = DataGridView1.RowCount
             ' The shared Xv, Yv, Zv, Av and Num2 are used as scratch here, so after closing they
             ' hold the last row that was read.
@@ -287,6 +287,7 @@ Partial Public Class FormNagaAna
                 sw.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
             sw.Close()
+            End Using
 
         Catch ex As Exception    '例外が発生したときの処理
             If English Then
@@ -302,7 +303,7 @@ Partial Public Class FormNagaAna
         Curdr = Application.StartupPath
         Try
             If System.IO.File.Exists(Curdr + "\Nagaana.ini") Then
-                Dim sr As StreamReader = New StreamReader(Curdr + "\Nagaana.ini")
+                Using sr As StreamReader = New StreamReader(Curdr + "\Nagaana.ini")
                 txtDia.Text = sr.ReadLine
                 txtD.Text = sr.ReadLine
                 txtPitch.Text = sr.ReadLine
@@ -346,13 +347,14 @@ Partial Public Class FormNagaAna
                 txtFile2.Text = sr.ReadLine
                 txtFile3.Text = sr.ReadLine
                 sr.Close()
+                End Using
             End If
 
             If System.IO.File.Exists(Curdr + "\NagaanaData.ini") Then
                 Dim st As String
                 Dim lst() As String
                 Dim k As Integer
-                Dim sr As StreamReader = New StreamReader(Curdr + "\NagaanaData.ini")
+                Using sr As StreamReader = New StreamReader(Curdr + "\NagaanaData.ini")
                 k = 0
                 Do
                     st = sr.ReadLine
@@ -370,6 +372,7 @@ Partial Public Class FormNagaAna
                     k = k + 1
                 Loop
                 sr.Close()
+                End Using
             End If
 
             If English = True Then
@@ -438,7 +441,7 @@ Partial Public Class FormNagaAna
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
 
-        Dim fg As FormGraphCircle = New FormGraphCircle
+        Using fg As FormGraphCircle = New FormGraphCircle
 
         If analysis(0) Then
             If Not System.IO.File.Exists(FilePath) Then
@@ -463,6 +466,7 @@ Partial Public Class FormNagaAna
 
             fg.ShowDialog()
         End If
+        End Using
 
     End Sub
 
