@@ -14,6 +14,7 @@ Partial Public Class FormNagaAna
         Dim Fdisp As FormGraphCircle
 
         Fdisp = New FormGraphCircle
+        Try
 
 
         '仕上のラインで表示
@@ -43,6 +44,9 @@ Partial Public Class FormNagaAna
             End If
             Fdisp.ShowDialog()
         End If
+        Finally
+            Fdisp.Dispose()
+        End Try
 
     End Sub
 #End Region
@@ -56,6 +60,7 @@ Partial Public Class FormNagaAna
         Dim Fdisp As FormGraphCircle
 
         Fdisp = New FormGraphCircle
+        Try
 
 
         If analysis(0) = True Then '描画用の座標作成
@@ -81,6 +86,9 @@ Partial Public Class FormNagaAna
             End If
             Fdisp.ShowDialog()
         End If
+        Finally
+            Fdisp.Dispose()
+        End Try
 
     End Sub
 #End Region
@@ -99,6 +107,7 @@ Partial Public Class FormNagaAna
         ' File9 under Curdr is overwritten on every call. For each grid row it gets point (1014),
         ' line (1011) and arc (-9988) records in that order, and the file ends with -9999.
         Ssw = New StreamWriter(Curdr & "\File9")
+        Try
 
         Area1.clear()
 
@@ -168,7 +177,9 @@ Partial Public Class FormNagaAna
 
         Next
         Ssw.WriteLine("-9999")   'データ終了
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
 
     End Sub
 #End Region
@@ -193,6 +204,7 @@ Partial Public Class FormNagaAna
             Exit Sub
         End If
 
+        Try
         If TextZ.Text <> "" Then
 
             ' The text is converted to Double on assignment. Non-numeric text throws here, before
@@ -204,6 +216,14 @@ Partial Public Class FormNagaAna
 
             AValue = TextA.Text
         End If
+        Catch ex As Exception
+            If English = True Then
+                MsgBox("The value is not a number.", , "Error!")
+            Else
+                MsgBox("数値を入力してください。", , "エラー！")
+            End If
+            Exit Sub
+        End Try
 
 
         '何件あるか?
@@ -488,6 +508,7 @@ Partial Public Class FormNagaAna
         Dim FTime As FormNcTime
 
         FTime = New FormNcTime
+        Try
 
         'NC時間計算(荒取)
         If analysis(0) = True Then '描画用の座標作成
@@ -516,6 +537,9 @@ Partial Public Class FormNagaAna
             FTime.ShowDialog()
 
         End If
+        Finally
+            FTime.Dispose()
+        End Try
     End Sub
 
     '----------------------------------------------------------------------------------
@@ -526,6 +550,7 @@ Partial Public Class FormNagaAna
         Dim FTime As FormNcTime
 
         FTime = New FormNcTime
+        Try
 
         'NC時間計算(仕上)
         If analysis(0) = True Then '描画用の座標作成
@@ -552,6 +577,9 @@ Partial Public Class FormNagaAna
             FTime.LblFile.Text = txtFile2.Text  'ファイル名表示
             FTime.ShowDialog()
         End If
+        Finally
+            FTime.Dispose()
+        End Try
 
     End Sub
 #End Region
