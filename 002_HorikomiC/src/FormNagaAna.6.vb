@@ -6,7 +6,7 @@ Partial Public Class FormNagaAna
             Dim i As Integer
             SaveFileDialog1.FileName = "NagaAnaData"
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub 'キャンセルが押されたら終了
-            Dim writer As New System.IO.StreamWriter(SaveFileDialog1.FileName) 'ファイル書込オープン
+            Using writer As New System.IO.StreamWriter(SaveFileDialog1.FileName) 'ファイル書込オープン
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
                 ' Each cell value converts implicitly to Double; non-numeric text throws and is
@@ -21,6 +21,7 @@ Partial Public Class FormNagaAna
                 writer.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
             writer.Close() 'ファイル書込クローズ
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
