@@ -159,6 +159,9 @@ Partial Public Class FormOpenSikaku
             End If
 
         Catch ex As Exception
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -337,7 +340,7 @@ Partial Public Class FormOpenSikaku
             If ZFchange > 0 Then swr.WriteLine("G01Z" & Format(Zv, "0.000"))
 
             Dim wZ As Double
-            wZ = Pitch
+            wZ = Min(Pitch, RoughH)
             i2 = 0
 
             While wZ <= RoughH
