@@ -283,7 +283,7 @@ Partial Public Class FormOpenSikaku
 
             op.WriteLine(buf)
             op.Close()
-            Dim op2 As New StreamWriter(Curdr & "\KonojiData.ini")
+            Using op2 As New StreamWriter(Curdr & "\KonojiData.ini")
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
                 ' Each row overwrites the shared Xv, Yv, Zv and Av fields.
@@ -301,6 +301,7 @@ Partial Public Class FormOpenSikaku
                 op2.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next i
             op2.Close()
+            End Using
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "Konoji.ini or KonojiData.ini file is can't Write." & vbCrLf & ex.Message, , "Error!")
@@ -409,7 +410,7 @@ Partial Public Class FormOpenSikaku
                 op.Close()
             End If
             If File.Exists(Curdr & "\KonojiData.ini") Then
-                Dim op2 As New StreamReader(Curdr & "\KonojiData.ini")
+                Using op2 As New StreamReader(Curdr & "\KonojiData.ini")
                 Dim buffer As String
                 Dim data As String()
                 i = 0
@@ -433,6 +434,7 @@ Partial Public Class FormOpenSikaku
 
                 Loop
                 op2.Close()
+                End Using
             End If
             ' This is reached only if both files were read without error. A read failure above
             ' jumps to the message and skips the English captions.
