@@ -22,6 +22,7 @@ Partial Public Class FormOpenSikaku
         Dim Zpls As Double
         '       ----------------------
         Ssw = New StreamWriter(Curdr + "\File9")
+        Try
         Area1.clear()
         YokoX = Yoko
         '       ----------------------
@@ -100,7 +101,9 @@ Partial Public Class FormOpenSikaku
         Next i
         '       ----------------------
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
     End Sub
     '-------------------------------------------------------------------------------------------------
     '       Ｚ値・切削速度 一括入力
@@ -163,6 +166,7 @@ Partial Public Class FormOpenSikaku
         Dim rtn As String
         Dim Access(4) As Double
         Dim k As Integer
+        Dim k0 As Integer
         Dim unit1 As Double
         '       ----------------------
         Try
@@ -200,6 +204,7 @@ Partial Public Class FormOpenSikaku
             ' Each added row is filled at index k, which starts at RowCount - 1 before the first
             ' Rows.Add.
             k = DataGridView1.RowCount - 1
+            k0 = k
             '       ----------------------
             Do
                 rtn = Ssr.ReadLine
@@ -221,16 +226,16 @@ Partial Public Class FormOpenSikaku
             Ssr.Close()
             '       ----------------------
             If English Then
-                ' k ends one past the last added row, so this number includes rows that were in
-                ' the grid before the read.
-                MsgBox(k & " lines are read.")
+                ' k ends one past the last added row, so k - k0 counts only the rows added by
+                ' this read.
+                MsgBox((k - k0) & " lines are read.")
             Else
-                MsgBox(k & " 件読み込みました。")
+                MsgBox((k - k0) & " 件読み込みました。")
             End If
             '       ----------------------
         Catch myExcept As Exception
             MsgBox(myExcept.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
     '-------------------------------------------------------------------------------------------------
