@@ -5,7 +5,7 @@ Partial Public Class FormOpenSikaku
 
     Private Sub btnWrite_Click(sender As Object, e As EventArgs) Handles btnWrite.Click
         Dim i As Integer
-        Dim sw As StreamWriter
+        Dim sw As StreamWriter = Nothing
 
         Try
             SaveFileDialog1.FileName = "KonojiData"
@@ -40,6 +40,8 @@ Partial Public Class FormOpenSikaku
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
 
     End Sub
