@@ -24,18 +24,37 @@ Public Class FormSet
     '---------------------------------------------------------------------------
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
 
-        ' Fields are stored one at a time. Empty or non-numeric text makes CInt or CDbl throw,
-        ' leaving the earlier fields already changed and the form open. CInt rounds rather than
-        ' truncates.
-        DispModule.FastX = CInt(txtFastX.Text)
-        DispModule.FastY = CInt(txtFastY.Text)
-        DispModule.FastZ = CInt(txtFastZ.Text)
-        DispModule.G00Hosei = CDbl(txtG00.Text)
-        DispModule.G01Hosei = CDbl(txtG01.Text)
+        ' All fields are converted first. If any text is empty or non-numeric, nothing is stored
+        ' and the form stays open. CInt rounds rather than truncates.
+        Dim valFastX As Integer, valFastY As Integer, valFastZ As Integer
+        Dim valG00 As Double, valG01 As Double
+        Dim valStdHi As Integer, valMaxHi As Integer
+        Try
+            valFastX = CInt(txtFastX.Text)
+            valFastY = CInt(txtFastY.Text)
+            valFastZ = CInt(txtFastZ.Text)
+            valG00 = CDbl(txtG00.Text)
+            valG01 = CDbl(txtG01.Text)
+            valStdHi = CInt(txtStdHi.Text)
+            valMaxHi = CInt(txtMaxHi.Text)
+        Catch ex As Exception
+            If CommonModule.English Then
+                MsgBox("Please enter a valid number.", , "warning!")
+            Else
+                MsgBox("数値を正しく入力してください。", , "警告！")
+            End If
+            Exit Sub
+        End Try
+
+        DispModule.FastX = valFastX
+        DispModule.FastY = valFastY
+        DispModule.FastZ = valFastZ
+        DispModule.G00Hosei = valG00
+        DispModule.G01Hosei = valG01
         ' StdHi and MaxHi are whole percentages of the tool diameter. For example, 60 gives a
         ' width of 6 mm for a 10 mm tool.
-        CommonModule.StdHi = CInt(txtStdHi.Text)
-        CommonModule.MaxHi = CInt(txtMaxHi.Text)
+        CommonModule.StdHi = valStdHi
+        CommonModule.MaxHi = valMaxHi
 
         Me.Close()
 
