@@ -19,6 +19,15 @@ Partial Public Class FormSikakuana
             Return False
         End If
 
+        If Not (IsNumeric(txtZrapid.Text) And IsNumeric(txtRr.Text) And IsNumeric(txtRH.Text) And IsNumeric(txtFH.Text) And IsNumeric(txtZFchange.Text) And IsNumeric(txtYoko.Text) And IsNumeric(txtTate.Text) And IsNumeric(txtCornerR.Text) And IsNumeric(txtDia.Text) And IsNumeric(txtD.Text) And IsNumeric(txtFeed.Text) And IsNumeric(txtSpeed.Text) And IsNumeric(txtPitch.Text) And IsNumeric(txtD2.Text) And IsNumeric(txtFeed2.Text) And IsNumeric(txtSpeed2.Text) And IsNumeric(txtKaisu.Text)) Then
+            If English = True Then
+                MsgBox("There is a non-numeric value. Input numbers only.", , "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", , "エラー！")
+            End If
+            Return False
+        End If
+
         CutterD = txtDia.Text
         If CutterD <= 0 Then
             If English = True Then
