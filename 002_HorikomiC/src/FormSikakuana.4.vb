@@ -238,6 +238,7 @@ KA:
                 ' In the single-depth branch the entry is always at Zv, and steps go down to
                 ' RoughH.
                 If ZFchange > 0 Then sunPich = Zv + ZFchange Else sunPich = Zv
+                If rate > RoughH Then rate = RoughH
 
                 swr.WriteLine("G00Z" & Format(sunPich, "0.000"))
                 If ZFchange > 0 Then
