@@ -308,7 +308,7 @@ Partial Public Class FormSikakuana
 
             sw.Close()
 
-            Dim sw2 As New StreamWriter(Curdr & "\ShikakuData.ini")
+            Using sw2 As New StreamWriter(Curdr & "\ShikakuData.ini")
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
                 ' Xv, Yv, Zv and Av are the same fields the path writers use, so after closing
@@ -326,7 +326,7 @@ Partial Public Class FormSikakuana
                 End If
                 sw2.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
-            sw2.Close()
+            End Using
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "Shikaku.ini or ShikakuData.ini file is can't Write." & vbCrLf & ex.Message, , "Error!")
