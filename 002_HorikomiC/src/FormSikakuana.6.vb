@@ -4,7 +4,7 @@ Partial Public Class FormSikakuana
 
     'フォームロード
     Private Sub FormCirDown_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim Reader As System.IO.StreamReader
+        Dim Reader As System.IO.StreamReader = Nothing
         Dim buf As String
         Dim Num As Integer
         Dim wcol() As String
@@ -221,6 +221,10 @@ Partial Public Class FormSikakuana
             Else
                 MsgBox(curdr & "\Shikaku.iniまたは、\ShikakuData.iniファイルが読めません。" & vbCrLf & ex.Message)
             End If
+        Finally
+            If Reader IsNot Nothing Then
+                Reader.Close()
+            End If
         End Try
 
     End Sub
@@ -229,7 +233,7 @@ Partial Public Class FormSikakuana
     'NCグラフボタン(荒取り)
     Private Sub BtnDisp_Click(sender As System.Object, e As System.EventArgs) Handles BtnDisp.Click
         ' The graph form is created before any check but is only shown when every check passes.
-        Dim cDisp As New FormGraphCircle
+        Using cDisp As New FormGraphCircle
 
 
         ' When analysis(0) returns False, nothing is plotted. No message is shown here.
@@ -263,11 +267,12 @@ Partial Public Class FormSikakuana
         End If
 
         cDisp.ShowDialog()
+        End Using
 
     End Sub
     'NCグラフボタン(仕上げ)
     Private Sub BtnDisp2_Click(sender As System.Object, e As System.EventArgs) Handles BtnDisp2.Click
-        Dim cDisp As New FormGraphCircle
+        Using cDisp As New FormGraphCircle
 
 
         If analysis(0) = False Then
@@ -298,11 +303,12 @@ Partial Public Class FormSikakuana
         End If
 
         cDisp.ShowDialog()
+        End Using
     End Sub
 
     '確認
     Private Sub btnKakunin_Click(sender As System.Object, e As System.EventArgs) Handles btnKakunin.Click
-        Dim cDisp As New FormGraphCircle
+        Using cDisp As New FormGraphCircle
 
 
         If analysis(0) = False Then
@@ -333,6 +339,7 @@ Partial Public Class FormSikakuana
         End If
 
         cDisp.ShowDialog()
+        End Using
     End Sub
 
 
