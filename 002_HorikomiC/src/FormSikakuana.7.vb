@@ -121,12 +121,17 @@ Partial Public Class FormSikakuana
         Dim Z1, A1 As Double
         ' Z1 and A1 are used only when their box has text. An empty box leaves that column
         ' unchanged.
-        If TextZ.Text <> "" Then
-            Z1 = TextZ.Text
-        End If
-        If TextA.Text <> "" Then
-            A1 = TextA.Text
-        End If
+        Try
+            If TextZ.Text <> "" Then
+                Z1 = TextZ.Text
+            End If
+            If TextA.Text <> "" Then
+                A1 = TextA.Text
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         ' Counting stops at the first row whose four values are all zero. Rows after it are
         ' neither counted nor changed. An empty cell such as the new-row line converts to 0, so it
@@ -187,7 +192,7 @@ Partial Public Class FormSikakuana
             End If
             FilePath = OpenFileDialog1.FileName
 
-            Dim c As Integer
+            Dim c, c0 As Integer
             Dim w2 As Double
             ' Unit choice 2 gives 0.001, choice 3 gives 0.01, and anything else gives 1.
             If DataUnit = 2 Then
@@ -201,6 +206,7 @@ Partial Public Class FormSikakuana
             ' Starts at the index of the last grid row. Each Add makes room so that index can be
             ' filled.
             c = DataGridView1.RowCount - 1
+            c0 = c
             Do
                 buf = Ssr.ReadLine()
                 If buf Is Nothing Then Exit Do
@@ -222,16 +228,16 @@ Partial Public Class FormSikakuana
             Loop Until buf Is Nothing
             Ssr.Close()
 
-            ' c also includes the rows that were already in the grid. It equals the number of
-            ' lines read only when the grid started empty.
+            ' c also includes the rows that were already in the grid, so c0 is taken off to give
+            ' the number of lines read.
             If English = True Then
-                MsgBox(c & " lines are read.")
+                MsgBox((c - c0) & " lines are read.")
             Else
-                MsgBox(c & " 件読み込みました。")
+                MsgBox((c - c0) & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
 
     End Sub
