@@ -86,7 +86,7 @@ Partial Public Class FormSikakuana
         Try
             SaveFileDialog1.FileName = "ShikakuData"
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
-            Dim file As New System.IO.StreamWriter(SaveFileDialog1.FileName)
+            Using file As New System.IO.StreamWriter(SaveFileDialog1.FileName)
             Dim Line As String
 
             Num2 = DataGridView1.RowCount
@@ -103,7 +103,7 @@ Partial Public Class FormSikakuana
                 Line = Xv & " " & Yv & " " & Zv & " " & Av
                 file.WriteLine(Line)
             Next
-            file.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
