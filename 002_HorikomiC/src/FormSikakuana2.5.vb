@@ -369,6 +369,7 @@ Partial Public Class FormSikakuana2
 
                 ' The single routine uses the same stepping as the staged loop, with RoughH as the
                 ' only limit.
+                If ZF1 > RoughH Then ZF1 = RoughH
                 Do While ZF1 <= RoughH
                     swr.WriteLine("(--- Z " & Format(Zv - ZF1, "0.000") & " ---)")
 
