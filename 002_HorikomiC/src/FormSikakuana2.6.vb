@@ -328,6 +328,7 @@ Partial Public Class FormSikakuana2
 
             Dim fs2 As StreamWriter
             fs2 = New StreamWriter(Curdr & "\ShikakuData2.ini")
+            Try
             ' Saving stops at the first row whose X, Y, Z, W and H are all 0, and later rows are
             ' not saved. CDbl turns Nothing into 0, so a row of empty cells also ends the list.
             Num2 = DataGridView1.RowCount
@@ -350,7 +351,9 @@ Partial Public Class FormSikakuana2
                 ' the reader must split on spaces and parse with the same culture.
                 fs2.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av & " " & Wv & " " & Hv & " " & Rv & " " & Ev & " " & Fv)
             Next
-            fs2.Close()
+            Finally
+                fs2.Close()
+            End Try
 
         Catch ex As Exception
             If English = True Then
