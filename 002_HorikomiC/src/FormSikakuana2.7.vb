@@ -18,7 +18,7 @@ Partial Public Class FormSikakuana2
             If File.Exists(Curdr & "\Shikaku2.ini") Then
                 ' The order of these ReadLine calls is the file layout, so adding, removing or
                 ' reordering one shifts every later value onto the wrong control or variable.
-                Dim iniReader As StreamReader = New StreamReader((Curdr & "\Shikaku2.ini"))
+                Using iniReader As StreamReader = New StreamReader((Curdr & "\Shikaku2.ini"))
                 Me.txtDia.Text = iniReader.ReadLine
                 Me.txtD.Text = iniReader.ReadLine
                 Me.txtPitch.Text = iniReader.ReadLine
@@ -86,6 +86,7 @@ Partial Public Class FormSikakuana2
                 Next i
 
                 iniReader.Close()
+                End Using
             End If
 
             ' Each line holds nine numbers for grid columns 0 to 8, separated by single spaces. A
@@ -93,7 +94,7 @@ Partial Public Class FormSikakuana2
             ' the handler below, keeping the rows already added.
             If File.Exists(Curdr & "\ShikakuData2.ini") Then
 
-                Dim lis As StreamReader = New StreamReader((Curdr & "\ShikakuData2.ini"))
+                Using lis As StreamReader = New StreamReader((Curdr & "\ShikakuData2.ini"))
                 Dim Cnt As Integer = 0
                 Dim bufDatas As String
                 Dim Datas As String()
@@ -121,6 +122,7 @@ Partial Public Class FormSikakuana2
                     Cnt += 1
                 End While
                 lis.Close()
+                End Using
             End If
 
 
