@@ -277,6 +277,7 @@ Partial Public Class FormSumitori
         Dim Num6 As Double
         Dim Num7 As Double
 
+        Try
         If TextZ.Text = "" And TextA.Text = "" Then
             If English Then
                 MsgBox("There is no Value.", MsgBoxStyle.OkOnly, "Error!")
@@ -334,6 +335,9 @@ Partial Public Class FormSumitori
                 DataGridView1(3, LineCnt).Value = Num7
             End If
         Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
 
     End Sub
 
@@ -378,6 +382,7 @@ Partial Public Class FormSumitori
             ' i starts at RowCount - 1, so each row from Rows.Add is the one filled. This holds
             ' only while the grid keeps its trailing new-row entry.
             i = DataGridView1.RowCount - 1
+            Dim StartRow As Integer = i
             Do
                 InData = Ssr.ReadLine
                 If InData Is Nothing Then Exit Do
@@ -396,11 +401,11 @@ Partial Public Class FormSumitori
 
             Ssr.Close()
             If English Then
-                ' i is a row index, so this count includes rows that were already in the grid
-                ' before the read.
-                MsgBox(i & " lines are read.")
+                ' i is a row index, so the rows that were already in the grid before the read
+                ' are taken off.
+                MsgBox((i - StartRow) & " lines are read.")
             Else
-                MsgBox(i & " 件読み込みました。")
+                MsgBox((i - StartRow) & " 件読み込みました。")
             End If
         Catch ex As Exception
             ' Rows added before the error stay in the grid.
