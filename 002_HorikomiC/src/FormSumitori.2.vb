@@ -313,6 +313,10 @@ Partial Public Class FormSumitori
             ' With no rows, Num becomes 1 so one position is still produced; ist only decides
             ' whether a message is shown.
             Num = 1
+            Xvv(1) = 0
+            Yvv(1) = 0
+            Zvv(1) = 0
+            Avv(1) = 0
         Else
             If ist = 1 Then
                 If English = True Then
