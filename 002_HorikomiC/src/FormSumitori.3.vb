@@ -8,6 +8,7 @@ Partial Public Class FormSumitori
 
 #Region "実行"
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
+        Dim sw1 As StreamWriter = Nothing, sw2 As StreamWriter = Nothing, sw3 As StreamWriter = Nothing
         Try
 
             If analysis(1) = False Then Exit Sub
@@ -29,7 +30,7 @@ Partial Public Class FormSumitori
 
 
             ' A new StreamWriter replaces any existing file at this path.
-            Dim sw1 As New StreamWriter(FilePath)
+            sw1 = New StreamWriter(FilePath)
 
             ' The approach radius is used only when it exceeds the cutter radius plus the
             ' remainder. Otherwise it is written and used as 0. For example, AprR 3.0 with CutR
@@ -103,7 +104,7 @@ Partial Public Class FormSumitori
             sw1.WriteLine("%")
             sw1.Close()
 
-            Dim sw2 As New StreamWriter(FilePath2)
+            sw2 = New StreamWriter(FilePath2)
 
             ' The finishing pass decides its approach with its own cutter radius and remainder.
             If (AprR <= CutR2 + Nokoshi2) Then
@@ -163,7 +164,7 @@ Partial Public Class FormSumitori
             sw2.WriteLine("%")
             sw2.Close()
 
-            Dim sw3 As New StreamWriter(FilePath3)
+            sw3 = New StreamWriter(FilePath3)
 
             ' The checking pass decides its approach with the roughing cutter and remainder, and
             ' it also takes the roughing speed and feed below.
@@ -234,6 +235,10 @@ Partial Public Class FormSumitori
         Catch ex As Exception
             ' Files finished before the error remain on disk as written.
             MsgBox(ex.Message)
+        Finally
+            If sw1 IsNot Nothing Then sw1.Close()
+            If sw2 IsNot Nothing Then sw2.Close()
+            If sw3 IsNot Nothing Then sw3.Close()
         End Try
 
 
