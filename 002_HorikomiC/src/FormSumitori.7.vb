@@ -503,7 +503,7 @@ Partial Public Class FormSumitori
             ssw.WriteLine(txtFile3.Text)
             ssw.Close()
 
-            Dim sw As New StreamWriter(Curdr & "\SumitoriData.ini")
+            Using sw As New StreamWriter(Curdr & "\SumitoriData.ini")
 
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
@@ -517,7 +517,7 @@ Partial Public Class FormSumitori
                 If Xv = 0.0 And Yv = 0.0 And Zv = 0.0 And Av = 0.0 Then Exit For
                 sw.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next i
-            sw.Close()
+            End Using
 
         Catch ex As Exception
             ' Errors are only reported; e.Cancel is not set, so the form closes anyway.
