@@ -11,7 +11,7 @@ Partial Public Class FormSumitori
     ''' or dropping a line shifts every later field onto the wrong control.
     ''' </summary>
     Private Sub FormCirDown_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Dim senddata As String
 
         Curdr = Application.StartupPath
@@ -186,6 +186,10 @@ Partial Public Class FormSumitori
             End If
 
         Catch ex As Exception
+            If sr IsNot Nothing Then
+                sr.Close()
+                sr = Nothing
+            End If
             ' One Try covers both files and the captions, so an error in either file also leaves
             ' the English captions unset.
             If English Then
