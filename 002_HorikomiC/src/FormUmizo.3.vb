@@ -382,8 +382,8 @@ Partial Public Class FormUmizo
     ''' </summary>
     Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
+        Dim s As System.IO.StreamWriter = Nothing
         Try
-            Dim s As System.IO.StreamWriter
             Dim ii As Integer
             s = New System.IO.StreamWriter(Curdr & "\Umizo.ini")
             s.WriteLine(txtDia.Text)
@@ -455,6 +455,7 @@ Partial Public Class FormUmizo
             s.Close()
 
         Catch sk As Exception
+            If s IsNot Nothing Then s.Close()
             If English = True Then
                 MsgBox(Curdr & "Umizo.ini or UmizoData.ini file is can't Write." & vbNewLine & sk.Message, MsgBoxStyle.OkOnly, "Error!")
             Else
