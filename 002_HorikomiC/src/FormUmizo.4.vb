@@ -23,7 +23,7 @@ Partial Public Class FormUmizo
             ' folder and three file names.
             If File.Exists(Curdr & "\Umizo.ini") Then
                 'ファイルから読み込み
-                Dim fin As New StreamReader(Curdr & "\Umizo.ini")
+                Using fin As New StreamReader(Curdr & "\Umizo.ini")
                 txtDia.Text = fin.ReadLine()
                 txtD.Text = fin.ReadLine()
                 txtPitch.Text = fin.ReadLine()
@@ -75,12 +75,13 @@ Partial Public Class FormUmizo
 
                 'ファイルクローズ
                 fin.Close()
+                End Using
             End If
 
             'データファイル読み込み
             If File.Exists(Curdr & "\UmizoData.ini") Then
                 'ファイルから読み込み
-                Dim fin As New StreamReader(Curdr & "\UmizoData.ini")
+                Using fin As New StreamReader(Curdr & "\UmizoData.ini")
 
                 N = 0
 
@@ -107,6 +108,7 @@ Partial Public Class FormUmizo
                 Loop
 
                 fin.Close()
+                End Using
             End If
             ' The English labels are set inside the same Try, so an error while reading either ini
             ' file leaves the form in Japanese.
@@ -372,6 +374,7 @@ Partial Public Class FormUmizo
 
             Exit Sub
         Else
+            Try
             If TextZ.Text <> "" Then
                 ' The text is converted to a number here; the text boxes are checked again in the
                 ' fill loop instead of testing Tz or TA, so a typed 0 is still written.
@@ -380,6 +383,10 @@ Partial Public Class FormUmizo
             If TextA.Text <> "" Then
                 TA = TextA.Text
             End If
+            Catch ex As Exception
+                MsgBox(ex.Message)
+                Exit Sub
+            End Try
 
 
             Num = 0
@@ -522,7 +529,7 @@ Partial Public Class FormUmizo
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
 
     End Sub
