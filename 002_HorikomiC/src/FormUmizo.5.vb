@@ -126,7 +126,7 @@ Partial Public Class FormUmizo
 
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
-            Dim outfile As New IO.StreamWriter(SaveFileDialog1.FileName)        'ファイルを開く
+            Using outfile As New IO.StreamWriter(SaveFileDialog1.FileName)        'ファイルを開く
             Num2 = DataGridView1.RowCount
 
             For i As Integer = 0 To Num2 - 1
@@ -142,7 +142,7 @@ Partial Public Class FormUmizo
                 outfile.WriteLine(CStr(Xv) & " " & CStr(Yv) & " " & CStr(Zv) & " " & CStr(Av))
             Next
 
-            outfile.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)
