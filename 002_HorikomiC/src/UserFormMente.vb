@@ -39,7 +39,7 @@ Public Class UserFormMente
         MName(9) = "Version"
         MName(10) = "WindowsDirectory"
 
-        On Error Resume Next
+        On Error GoTo ErrHandler
 
         SaveFileDialog1.FileName = "PCDATA-HC.txt"
         If English Then
@@ -55,6 +55,8 @@ Public Class UserFormMente
 
         Dim writer As New System.IO.StreamWriter(Filename2)
 
+        ' The operating system's part is left out where WMI can't be queried.
+        On Error Resume Next
         Dim MQuery2 As New System.Management.ManagementObjectSearcher( _
                            "Select * From Win32_OperatingSystem")
         Dim MCollection2 As System.Management.ManagementObjectCollection = MQuery2.Get()
@@ -76,6 +78,7 @@ Public Class UserFormMente
                 Next
             Next MProperty2
         Next MObject2
+        On Error GoTo ErrHandler
 
 
         writer.WriteLine("  ---------------------------------------------------------------  ")
@@ -131,6 +134,14 @@ Public Class UserFormMente
             MsgBox("File is Created.")
         Else
             MsgBox("ファイルを作成しました。")
+        End If
+        Exit Sub
+ErrHandler:
+        If writer IsNot Nothing Then writer.Close()
+        If English Then
+            MsgBox("Can't write out PC Information." & vbCrLf & Err.Description)
+        Else
+            MsgBox("ＰＣ情報が書き込めません。" & vbCrLf & Err.Description)
         End If
     End Sub
 
