@@ -177,7 +177,7 @@ Partial Public Class FormLcharacter
             End If
 
             '荒loop開始
-            Zloop = Pitch
+            Zloop = Math.Min(Pitch, RoughH)
             kp = 0
             While Zloop <= RoughH
                 ' Kakudo is recomputed at each level because the inner passes overwrite xy1 to
@@ -247,7 +247,7 @@ Partial Public Class FormLcharacter
 
                 ' Depth steps by Pitch, with the last step clamped to RoughH; RoughH 5 with Pitch
                 ' 2 cuts at 2, 4 and 5. The middle branch steps past RoughH so the loop ends after
-                ' the final level. If RoughH is below Pitch, no level is cut.
+                ' the final level. If RoughH is below Pitch, one level is cut at RoughH.
                 If RoughH - Zloop > Pitch Then
                     Zloop = Zloop + Pitch
                 ElseIf RoughH = Zloop Then

@@ -28,9 +28,8 @@ Partial Public Class FormLine
             If ZFchange > 0 Then kykZ = Zv + ZFchange Else kykZ = Zv
             swr.WriteLine("G00Z" + Format(kykZ, "0.000"))
             If ZFchange > 0 Then swr.WriteLine("G01Z" + Format(Zv, "0.000"))
-            kak2 = Pitch : ary = 0
-            ' kak2 starts at one Pitch, so if RoughH is less than Pitch no depth pass is written,
-            ' only the approach and the final retract.
+            kak2 = Math.Min(Pitch, RoughH) : ary = 0
+            ' kak2 starts at one Pitch, or at RoughH if RoughH is less than Pitch.
             Do While kak2 <= RoughH
                 AprR2 = Tate + AprR
                 ' The inner passes leave the last Kakudo call set to a tateAry remainder and a

@@ -380,7 +380,7 @@ Partial Public Class FormNagaAna
 
             swr.WriteLine("G00X" & Format(Xv, "0.000") & "Y" & Format(Yv, "0.000"))
 
-            i = Pitch
+            i = Math.Min(Pitch, RoughH)
 
             ' 下穴開始深さ
             If ZFchange > 0 Then

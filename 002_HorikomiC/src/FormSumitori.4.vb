@@ -174,7 +174,7 @@ Partial Public Class FormSumitori
         Next i
 
         If DataType = 1 Then                                '荒仕上げプログラム
-            IX = Pitch      ' ﾋﾟｯﾁ取り込み
+            IX = Math.Min(Pitch, RoughH)      ' ﾋﾟｯﾁ取り込み
 
             ssw.WriteLine("G00X" & Format(Xv + Tx(2), "0.000") & "Y" & Format(Yv + Ty(2), "0.000"))
             ' With ZFchange above zero, the rapid stops ZFchange above Zv and the last part of the
@@ -189,8 +189,8 @@ Partial Public Class FormSumitori
                 ssw.WriteLine("G01Z" & Format(Zv, "0.000"))
             End If
 
-            ' Pitch must be above zero, or IX never grows. If Pitch exceeds RoughH, no rough pass
-            ' is written.
+            ' Pitch must be above zero, or IX never grows. If Pitch exceeds RoughH, one rough pass
+            ' is written, at RoughH.
             Do While IX <= RoughH
 
                 ssw.WriteLine("(--- Z " & Format(Zv - IX, "0.000") & " ---)")

@@ -280,7 +280,7 @@ Partial Public Class FormSumitori
 
 
         If DataType = 1 Then
-            Pitch = CommonModule.Pitch
+            Pitch = Math.Min(CommonModule.Pitch, CommonModule.RoughH)
             ssw.WriteLine("G00X" + Format(Xv + Xc(2), "0.000") + "Y" + _
                 Format(Yv + Yc(2), "0.000"))
             ' With a positive ZFchange the tool rapids only to ZFchange above Zv and feeds the
@@ -294,8 +294,8 @@ Partial Public Class FormSumitori
             If CommonModule.ZFchange > 0 Then
                 ssw.WriteLine("G01Z" + Format(Zv, "0.000"))
             End If
-            ' CommonModule.Pitch must be positive for this loop to end. If it exceeds RoughH, no
-            ' pass is written and the tool only retracts.
+            ' CommonModule.Pitch must be positive for this loop to end. If it exceeds RoughH, one
+            ' pass is written, at RoughH.
             Do While Pitch <= CommonModule.RoughH
                 ssw.WriteLine("(--- Z " + Format(Zv - Pitch, "0.000") + _
                     " ---)")

@@ -129,7 +129,7 @@ Partial Public Class FormSumitori
         Next
 
         If DataType = 1 Then
-            Z2 = Pitch
+            Z2 = Math.Min(Pitch, RoughH)
             ssw.WriteLine("G00X" & Format(Xv + PosX(2), "0.000") & "Y" & Format(Yv + PosY(2), "0.000"))
             ' A positive ZFchange rapids only to that height above Zv and feeds the rest.
             ' Otherwise the rapid goes straight to Zv.
@@ -142,8 +142,8 @@ Partial Public Class FormSumitori
             If ZFchange > 0 Then
                 ssw.WriteLine("G01Z" & Format(Zv, "0.000"))
             End If
-            ' Depths start one Pitch below Zv. If RoughH is less than Pitch, no roughing pass is
-            ' written, only the approach and retract.
+            ' Depths start one Pitch below Zv. If RoughH is less than Pitch, one roughing pass is
+            ' written, at RoughH.
             Do While Z2 <= RoughH
                 ssw.WriteLine("(--- Z " & Format(Zv - Z2, "0.000") & " ---)")
                 If Apr2 > 0 Then

@@ -244,7 +244,7 @@ Partial Public Class FormSumitori
         '---プログラムデータ作成---'
         If DataType = 1 Then
             '---粗取り用---
-            PreRoughH = Pitch
+            PreRoughH = Math.Min(Pitch, RoughH)
             ssw.WriteLine("G00X" & Format(Xv + Xs(2), "0.000") & "Y" & Format(Yv + Ys(2), "0.000"))
             ' With ZFchange above zero the rapid stops ZFchange above Zv and the rest is fed with
             ' G01; otherwise the rapid goes straight to Zv.

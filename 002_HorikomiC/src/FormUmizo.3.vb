@@ -144,11 +144,11 @@ Partial Public Class FormUmizo
             swr.WriteLine("G00Z" & Format(ZP, "0.000"))
             If ZFchange > 0 Then swr.WriteLine("G01Z" & Format(Zv, "0.000"))
 
-            LL = Pitch
+            LL = Math.Min(Pitch, RoughH)
             Dim i As Integer
             Dim PassFlag As Integer = 0
-            ' Pitch must be above zero or LL never grows. If RoughH is below Pitch no pass is
-            ' written.
+            ' Pitch must be above zero or LL never grows. If RoughH is below Pitch one pass is
+            ' written, at RoughH.
             While LL <= RoughH
                 TateA = Tate - Nokoshi * 2
                 YokoA = YokoX - Nokoshi * 2
