@@ -163,6 +163,7 @@ Partial Public Class FormLine
             ' Writing starts at RowCount - 1, after the existing rows and before the last row, so
             ' loaded rows are added to the list.
             WkCnt = DataGridView1.RowCount - 1
+            Dim WkCnt0 As Integer = WkCnt
             While True
                 srbuf = Ssr.ReadLine()
                 If srbuf Is Nothing Then Exit While
@@ -180,11 +181,11 @@ Partial Public Class FormLine
             End While
             Ssr.Close()
             If English Then
-                ' WkCnt includes rows that were in the grid before loading, so this shows the
-                ' total row count.
-                MsgBox(CStr(WkCnt) + " lines are read.")
+                ' WkCnt includes rows that were in the grid before loading, so WkCnt0 is taken
+                ' off.
+                MsgBox(CStr(WkCnt - WkCnt0) + " lines are read.")
             Else
-                MsgBox(CStr(WkCnt) + " 件読み込みました。")
+                MsgBox(CStr(WkCnt - WkCnt0) + " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -324,6 +324,7 @@ Partial Public Class FormNagaAna
             ' cnt starts at RowCount - 1 so that new rows follow those already in the grid. Each
             ' Rows.Add comes before row cnt is filled.
             cnt = DataGridView1.RowCount - 1
+            Dim cnt0 As Integer = cnt
             Do
                 sik = Ssr.ReadLine()
                 If sik Is Nothing Then Exit Do
@@ -346,11 +347,11 @@ Partial Public Class FormNagaAna
             Ssr.Close()
 
             If English = True Then
-                ' cnt starts from RowCount - 1, so rows already in the grid before the read are
-                ' included in the number shown.
-                MsgBox(cnt & " lines are read.")
+                ' cnt starts from RowCount - 1, so the rows already in the grid before the read
+                ' are taken off.
+                MsgBox((cnt - cnt0) & " lines are read.")
             Else
-                MsgBox(cnt & " 件読み込みました。")
+                MsgBox((cnt - cnt0) & " 件読み込みました。")
             End If
 
         Catch ex As Exception

@@ -47,8 +47,9 @@ Partial Public Class FormSikakuana2
 
             Ssr = New StreamReader(StrFName)
             ' Rows are written from index RowCount - 1 onward, so a new read appends after rows
-            ' already in the grid, and the count reported at the end starts from this value.
+            ' already in the grid, and the count reported at the end takes this value off.
             Datacnt = DataGridView1.RowCount - 1
+            Dim Datacnt0 As Integer = Datacnt
             Do
                 value = Ssr.ReadLine
                 If value Is Nothing Then Exit Do
@@ -73,9 +74,9 @@ Partial Public Class FormSikakuana2
             Loop Until value Is Nothing
             Ssr.Close()
             If English = True Then
-                MsgBox(CStr(Datacnt) + " lines are read.")
+                MsgBox(CStr(Datacnt - Datacnt0) + " lines are read.")
             Else
-                MsgBox(CStr(Datacnt) + " 件読み込みました。")
+                MsgBox(CStr(Datacnt - Datacnt0) + " 件読み込みました。")
 
             End If
         Catch ex As Exception

@@ -494,8 +494,9 @@ Partial Public Class FormUmizo
             Ssr = New StreamReader(Fn)
             ' K starts at RowCount - 1, so with the grid's new-row placeholder present, the first
             ' added row lands there and K ends as the total row count, old rows included; the
-            ' message below shows that total, not only the lines from this file.
+            ' message below takes K0 off to show only the lines from this file.
             K = DataGridView1.RowCount - 1
+            Dim K0 As Integer = K
 
             Do 'データがある間繰り返す
                 NU = Ssr.ReadLine
@@ -522,9 +523,9 @@ Partial Public Class FormUmizo
 
             Ssr.Close()
             If English Then
-                MsgBox(K & " lines are read.")
+                MsgBox((K - K0) & " lines are read.")
             Else
-                MsgBox(K & " 件読み込みました。")
+                MsgBox((K - K0) & " 件読み込みました。")
             End If
 
         Catch ex As Exception
