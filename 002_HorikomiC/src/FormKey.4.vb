@@ -168,7 +168,7 @@ Partial Public Class FormKey
 
         Try
             If File.Exists(Curdr & "\Keymizo.ini") = True Then
-                Dim sr As New StreamReader(Curdr & "\Keymizo.ini")
+                Using sr As New StreamReader(Curdr & "\Keymizo.ini")
                 txtDia.Text = sr.ReadLine()
                 txtD.Text = sr.ReadLine()
                 txtPitch.Text = sr.ReadLine()
@@ -215,9 +215,10 @@ Partial Public Class FormKey
                 txtFile3.Text = sr.ReadLine()
 
                 sr.Close()
+                End Using
             End If
             If File.Exists(Curdr & "\KeymizoData.ini") = True Then
-                Dim sr As New StreamReader(Curdr & "\KeymizoData.ini")
+                Using sr As New StreamReader(Curdr & "\KeymizoData.ini")
                 Dim ln2 As String
                 Dim i As Integer
                 Dim b() As String
@@ -240,6 +241,7 @@ Partial Public Class FormKey
                     i = i + 1
                 Loop
                 sr.Close()
+                End Using
             End If
             ' Labels switch to English only if both files were read without an exception, because
             ' this step is inside the same Try.

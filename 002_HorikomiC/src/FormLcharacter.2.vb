@@ -424,6 +424,9 @@ Partial Public Class FormLcharacter
             End If
 
         Catch ex As System.Exception
+            If swr IsNot Nothing Then swr.Close()
+            If swf IsNot Nothing Then swf.Close()
+            If swc IsNot Nothing Then swc.Close()
             MsgBox(ex.Message)
         End Try
 

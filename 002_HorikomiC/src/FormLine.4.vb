@@ -246,8 +246,7 @@ Partial Public Class FormLine
             swo.WriteLine(txtFile3.Text)
 
             swo.Close()
-            Dim swi As System.IO.StreamWriter    'LineOffData.ini
-            swi = New System.IO.StreamWriter(Curdr & "\" & "LineOffData.ini") '書き込み用ファイルを開く
+            Using swi As New System.IO.StreamWriter(Curdr & "\" & "LineOffData.ini") '書き込み用ファイルを開く
             ' This also overwrites the shared Xv, Yv, Zv, Av and Num2 values with the last row
             ' read.
             Num2 = DataGridView1.RowCount  'データの数
@@ -262,7 +261,7 @@ Partial Public Class FormLine
                 ' four numbers.
                 swi.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
-            swi.Close()
+            End Using
 
         Catch ex As Exception
             If English = True Then

@@ -316,11 +316,10 @@ Partial Public Class FormOpenSikaku
         ' Both settings files are read from and written to the program's startup folder.
         Curdr = Application.StartupPath
         Try
-            Dim op As StreamReader
             Dim i As Integer
             Dim buf As String
             If File.Exists(Curdr & "\Konoji.ini") Then
-                op = New StreamReader(Curdr & "\Konoji.ini")
+                Using op As New StreamReader(Curdr & "\Konoji.ini")
                 buf = op.ReadLine()
                 txtDia.Text = buf
                 buf = op.ReadLine()
@@ -408,6 +407,7 @@ Partial Public Class FormOpenSikaku
 
                 txtFile3.Text = buf
                 op.Close()
+                End Using
             End If
             If File.Exists(Curdr & "\KonojiData.ini") Then
                 Using op2 As New StreamReader(Curdr & "\KonojiData.ini")

@@ -294,7 +294,7 @@ Partial Public Class FormSikakuana2
             End If
 
             '↓ライタークリエートで書き込みファイル名を開く
-            Dim swp As New StreamWriter(SaveFileDialog1.FileName)
+            Using swp As New StreamWriter(SaveFileDialog1.FileName)
 
             '↓書き込み
             Dim i As Integer
@@ -328,7 +328,7 @@ Partial Public Class FormSikakuana2
                               CStr(Rv) + " " + CStr(Ev) + " " + CStr(Fv))
             Next
 
-            swp.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)

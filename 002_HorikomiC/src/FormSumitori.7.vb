@@ -435,7 +435,7 @@ Partial Public Class FormSumitori
         Try
             SaveFileDialog1.FileName = "SumitoriData"
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
-            Dim sw As New StreamWriter(SaveFileDialog1.FileName)
+            Using sw As New StreamWriter(SaveFileDialog1.FileName)
             For i As Integer = 0 To DataGridView1.RowCount - 1
                 Xv = DataGridView1.Item(0, i).Value
                 Yv = DataGridView1.Item(1, i).Value
@@ -444,7 +444,7 @@ Partial Public Class FormSumitori
                 If Xv = 0.0 And Yv = 0.0 And Zv = 0.0 And Av = 0.0 Then Exit For
                 sw.WriteLine(Xv & " " & Yv & " " & Zv & " " & Av)
             Next
-            sw.Close()
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
