@@ -315,6 +315,7 @@ Partial Public Class FormLcharacter
         Dim Zsagari As Double
 
         Ssw = New StreamWriter(Curdr & "\File9")
+        Try
         Area1.clear()
 
         YokoX = Yoko
@@ -367,7 +368,9 @@ Partial Public Class FormLcharacter
         Next i
 
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
 
     End Sub
 

@@ -13,6 +13,7 @@ Partial Public Class FormSikakuana
     ''' </summary>
     Private Sub ZukeiPlot(ByVal flag As Integer)
         Ssw = New StreamWriter(Curdr & "\File9")
+        Try
         Area1.clear()
         Dim i As Integer
         Dim zz As Double
@@ -103,7 +104,9 @@ Partial Public Class FormSikakuana
 
         ' Written once after all rows. With Num 0 the file holds only this line.
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
     End Sub
 
     Private Sub btnInputZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputZ.Click

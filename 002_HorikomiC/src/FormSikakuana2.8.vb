@@ -12,6 +12,7 @@ Partial Public Class FormSikakuana2
 
         'データ保存ファイルを開く
         DispModule.Ssw = New System.IO.StreamWriter(Curdr & "\File9")
+        Try
 
         'グラフをクリアーする
         DispModule.Area1.clear()
@@ -109,7 +110,9 @@ Partial Public Class FormSikakuana2
         DispModule.Ssw.WriteLine("-9999")
 
         'データ保存ファイルを閉じる
-        DispModule.Ssw.Close()
+        Finally
+            DispModule.Ssw.Close()
+        End Try
 
     End Sub
 

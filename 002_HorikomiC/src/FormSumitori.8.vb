@@ -380,6 +380,7 @@ Partial Public Class FormSumitori
         If ret = True Then
             ' File9 is recreated on every call and ends with a -9999 line.
             Ssw = New StreamWriter(Curdr + "\File9")
+            Try
             'クリア
             Area1.clear()
             '座標の数だけループ
@@ -422,7 +423,9 @@ Partial Public Class FormSumitori
                 Next
             Next
             Ssw.WriteLine("-9999")
-            Ssw.Close()
+            Finally
+                Ssw.Close()
+            End Try
         End If
     End Sub
     '*******パターン１の素図作成*********

@@ -296,6 +296,7 @@ Partial Public Class FormUmizo
         Dim Ht As Double
         '図形をプロットする
         Ssw = New StreamWriter(Curdr & "\File9")
+        Try
 
         '      表示をクリア
         Area1.clear()
@@ -356,7 +357,9 @@ Partial Public Class FormUmizo
         Next J
         ' This line is written once, after all rows, before the file is closed.
         Ssw.WriteLine("-9999")
-        Ssw.Close()
+        Finally
+            Ssw.Close()
+        End Try
     End Sub
 
     Private Sub btnInputZ_Click(ByVal sender As System.Object, _
