@@ -348,7 +348,7 @@ Partial Public Class FormKey
     End Sub
 
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
-        Dim FormNcTime As New FormNcTime
+        Using FormNcTime As New FormNcTime
 
         ' analysis(0) must return True before either estimate runs. A return of 1 from GetNcTime
         ' stops the dialog from opening.
@@ -372,10 +372,11 @@ Partial Public Class FormKey
         End If
         FormNcTime.LblFile.Text = txtFile.Text
         FormNcTime.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
-        Dim FormNcTime As New FormNcTime
+        Using FormNcTime As New FormNcTime
 
         If analysis(0) = False Then Exit Sub
         If File.Exists(FilePath2) = False Then
@@ -397,6 +398,7 @@ Partial Public Class FormKey
         End If
         FormNcTime.LblFile.Text = txtFile2.Text
         FormNcTime.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click

@@ -383,7 +383,7 @@ Partial Public Class FormKey2
     End Sub
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
-        Dim Dsp As FormGraphCircle = New FormGraphCircle
+        Using Dsp As FormGraphCircle = New FormGraphCircle
         Dim rtn As Integer
 
         ' analysis(0) must return True before FilePath is checked. On False nothing is shown.
@@ -412,10 +412,11 @@ Partial Public Class FormKey2
         End If
 
         Dsp.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
-        Dim Dsp As FormGraphCircle = New FormGraphCircle
+        Using Dsp As FormGraphCircle = New FormGraphCircle
         Dim rtn As Integer
 
         If analysis(0) = False Then Exit Sub
@@ -443,10 +444,11 @@ Partial Public Class FormKey2
 
         Dsp.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim Dsp As FormGraphCircle = New FormGraphCircle
+        Using Dsp As FormGraphCircle = New FormGraphCircle
         Dim rtn As Integer
 
         If analysis(0) = False Then Exit Sub
@@ -473,6 +475,7 @@ Partial Public Class FormKey2
         End If
 
         Dsp.ShowDialog()
+        End Using
     End Sub
 
 

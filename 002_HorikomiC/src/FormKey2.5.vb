@@ -342,7 +342,7 @@ Partial Public Class FormKey2
     End Sub
 
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
-        Dim FormNcTime1 As New FormNcTime
+        Using FormNcTime1 As New FormNcTime
         ' analysis(0) must return True before any file is checked.
         If analysis(0) = False Then Exit Sub
 
@@ -370,10 +370,11 @@ Partial Public Class FormKey2
 
         FormNcTime1.LblFile.Text = txtFile.Text
         FormNcTime1.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
-        Dim FormNcTime1 As New FormNcTime
+        Using FormNcTime1 As New FormNcTime
         If analysis(0) = False Then Exit Sub
 
         If File.Exists(FilePath2) = False Then
@@ -398,5 +399,6 @@ Partial Public Class FormKey2
 
         FormNcTime1.LblFile.Text = txtFile2.Text
         FormNcTime1.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -197,7 +197,7 @@ Partial Public Class FormLcharacter
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
 
-        Dim FormG As New FormGraphCircle
+        Using FormG As New FormGraphCircle
 
         ' Nothing is drawn unless analysis(0) returns True, and the file checked next must already
         ' exist.
@@ -233,11 +233,12 @@ Partial Public Class FormLcharacter
 
         FormG.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
 
-        Dim FormG As New FormGraphCircle
+        Using FormG As New FormGraphCircle
 
         If analysis(0) = False Then
             Exit Sub
@@ -267,11 +268,12 @@ Partial Public Class FormLcharacter
 
         FormG.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
 
-        Dim FormG As New FormGraphCircle
+        Using FormG As New FormGraphCircle
 
         If analysis(0) = False Then
             Exit Sub
@@ -303,6 +305,7 @@ Partial Public Class FormLcharacter
 
         FormG.ShowDialog()
 
+        End Using
     End Sub
 
     ''' <summary>

@@ -24,7 +24,7 @@ Partial Public Class FormLcharacter
     '       荒取りＮｃ 実行時間　クリック時
     '***************************************
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
-        Dim Fm As New FormNcTime
+        Using Fm As New FormNcTime
         ' If analysis(0) fails, the click ends here without a message from this form.
         If analysis(0) = False Then Exit Sub
         If Not System.IO.File.Exists(FilePath) Then
@@ -48,12 +48,13 @@ Partial Public Class FormLcharacter
         End If
         Fm.LblFile.Text = txtFile.Text
         Fm.ShowDialog()
+        End Using
     End Sub
     '***************************************
     '         仕上実行時間 クリック時
     '***************************************
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
-        Dim Fm As New FormNcTime
+        Using Fm As New FormNcTime
         If analysis(0) = False Then Exit Sub
         If Not System.IO.File.Exists(FilePath2) Then
             If English Then
@@ -74,6 +75,7 @@ Partial Public Class FormLcharacter
         End If
         Fm.LblFile.Text = txtFile2.Text
         Fm.ShowDialog()
+        End Using
     End Sub
     '***************************************
     '            グリッドを書き込む  クリック時

@@ -414,7 +414,7 @@ Partial Public Class FormLine
     '   グラフ表示（荒取り）
     '*****************************************************************************************
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
-        Dim SubForm2 As New FormGraphCircle
+        Using SubForm2 As New FormGraphCircle
 
         '編集　全てチェック ****************************************************
         If analysis(0) = True Then
@@ -432,12 +432,13 @@ Partial Public Class FormLine
                 Call SubForm2.ShowDialog()
             End If
         End If
+        End Using
     End Sub
     '*****************************************************************************************
     '   グラフ表示（仕上げ）
     '*****************************************************************************************
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
-        Dim SubForm2 As New FormGraphCircle
+        Using SubForm2 As New FormGraphCircle
 
         '編集　全てチェック ****************************************************
         If analysis(0) = True Then
@@ -456,12 +457,13 @@ Partial Public Class FormLine
                 Call SubForm2.ShowDialog()
             End If
         End If
+        End Using
     End Sub
     '*****************************************************************************************
     '   グラフ表示（確認のファイル）
     '*****************************************************************************************
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim SubForm2 As New FormGraphCircle
+        Using SubForm2 As New FormGraphCircle
 
         '編集　全てチェック ****************************************************
         If analysis(0) = True Then
@@ -480,6 +482,7 @@ Partial Public Class FormLine
                 Call SubForm2.ShowDialog()
             End If
         End If
+        End Using
     End Sub
 
 End Class

@@ -288,7 +288,7 @@ Partial Public Class FormLine
     End Sub
     '時間管理
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
-        Dim FormNcTime As New FormNcTime
+        Using FormNcTime As New FormNcTime
         Dim stTime As Double
         ' The estimate needs analysis(0) to pass and an existing file. The path is the one last
         ' opened with the roughing edit button.
@@ -315,10 +315,11 @@ Partial Public Class FormLine
         End If
         FormNcTime.LblFile.Text = txtFile.Text
         FormNcTime.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
-        Dim FormNcTime As New FormNcTime
+        Using FormNcTime As New FormNcTime
         Dim stTime As Double
 
         If analysis(0) = False Then Exit Sub
@@ -343,6 +344,7 @@ Partial Public Class FormLine
         End If
         FormNcTime.LblFile.Text = txtFile2.Text
         FormNcTime.ShowDialog()
+        End Using
     End Sub
     '書出
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click

@@ -222,11 +222,12 @@ Public Class FormMain
 
     End Sub
     Private Sub btnNcDisp_Click(sender As System.Object, e As System.EventArgs) Handles btnNcDisp.Click
-        Dim fsub As New FormNCdisp
+        Using fsub As New FormNCdisp
         If UserCheckRight() = False Then Exit Sub
 
         fsub.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub btnMainte_Click(sender As System.Object, e As System.EventArgs) Handles btnMainte.Click
@@ -313,9 +314,10 @@ Public Class FormMain
     End Sub
 
     Private Sub btnSet_Click(sender As System.Object, e As System.EventArgs) Handles btnSet.Click
-        Dim fSub As New FormSet
+        Using fSub As New FormSet
         ' There is no rights check here either, the same as maintenance.
         fSub.ShowDialog()
 
+        End Using
     End Sub
 End Class

@@ -513,7 +513,7 @@ Partial Public Class FormOpenSikaku
     End Sub
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click
-        Dim Form As New FormGraphCircle
+        Using Form As New FormGraphCircle
 
         ' The preview needs analysis(0) to succeed and the file to exist. A return of 1 from
         ' ncplotC marks an error, and then no graph is shown.
@@ -536,10 +536,11 @@ Partial Public Class FormOpenSikaku
             Exit Sub
         End If
         Form.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
-        Dim Form As New FormGraphCircle
+        Using Form As New FormGraphCircle
 
         If analysis(0) = False Then Exit Sub
         If File.Exists(FilePath2) = False Then
@@ -560,10 +561,11 @@ Partial Public Class FormOpenSikaku
             Exit Sub
         End If
         Form.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim Form As New FormGraphCircle
+        Using Form As New FormGraphCircle
 
         If analysis(0) = False Then Exit Sub
         If File.Exists(FilePath3) = False Then
@@ -586,6 +588,7 @@ Partial Public Class FormOpenSikaku
             Exit Sub
         End If
         Form.ShowDialog()
+        End Using
     End Sub
 
 End Class

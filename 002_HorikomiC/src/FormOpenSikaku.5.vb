@@ -351,7 +351,7 @@ Partial Public Class FormOpenSikaku
     '-------------------------------------------------------------------------------------------------
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
         '       ----------------------
-        Dim FormNC1 As New FormNcTime()
+        Using FormNC1 As New FormNcTime()
         '       ----------------------
         If analysis(0) = False Then Exit Sub
         ' FilePath keeps its last assigned value, for example from btnEditR_Click. It is not
@@ -378,13 +378,14 @@ Partial Public Class FormOpenSikaku
         End If
         FormNC1.LblFile.Text = txtFile.Text
         FormNC1.ShowDialog()
+        End Using
     End Sub
     '-------------------------------------------------------------------------------------------------
     '        TimeEstimation  １
     '-------------------------------------------------------------------------------------------------
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
         '       ----------------------
-        Dim FormNC1 As New FormNcTime()
+        Using FormNC1 As New FormNcTime()
         '       ----------------------
         If analysis(0) = False Then Exit Sub
         ' FilePath2 keeps its last assigned value, for example from btnEditF_Click. It is not
@@ -408,5 +409,6 @@ Partial Public Class FormOpenSikaku
         End If
         FormNC1.LblFile.Text = txtFile2.Text
         FormNC1.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -34,7 +34,7 @@ Partial Public Class FormSikakuana
         Shell(UseEditor & " " & Chr(34) & FilePath2 & Chr(34) & " ", 1)
     End Sub
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
-        Dim fNCT = New FormNcTime()
+        Using fNCT As New FormNcTime()
         If analysis(0) = False Then Exit Sub
         If File.Exists(FilePath) = False Then
             If English Then
@@ -57,9 +57,10 @@ Partial Public Class FormSikakuana
         End If
         fNCT.LblFile.Text = txtFile.Text
         fNCT.ShowDialog()
+        End Using
     End Sub
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
-        Dim fNCT = New FormNcTime()
+        Using fNCT As New FormNcTime()
         If analysis(0) = False Then Exit Sub
         If File.Exists(FilePath2) = False Then
             If English Then
@@ -80,6 +81,7 @@ Partial Public Class FormSikakuana
         End If
         fNCT.LblFile.Text = txtFile2.Text
         fNCT.ShowDialog()
+        End Using
     End Sub
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
         Dim J As Integer
@@ -109,8 +111,9 @@ Partial Public Class FormSikakuana
         End Try
     End Sub
     Private Sub BtnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSet.Click
-        Dim FSD = New FormDeepSet()
+        Using FSD As New FormDeepSet()
         FSD.ShowDialog()
+        End Using
     End Sub
 
     Private Sub RbnDeepYes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RbnDeepYes.CheckedChanged

@@ -202,7 +202,7 @@ Partial Public Class FormSikakuana2
     ''' the file is checked.
     ''' </summary>
     Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp.Click  '荒取り
-        Dim Form7 As New FormGraphCircle
+        Using Form7 As New FormGraphCircle
 
         'データ解析
         If analysis(0) = False Then Exit Sub
@@ -231,6 +231,7 @@ Partial Public Class FormSikakuana2
         End If
 
         Form7.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -238,7 +239,7 @@ Partial Public Class FormSikakuana2
     ''' 2.
     ''' </summary>
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click  '仕上げ
-        Dim Form7 As New FormGraphCircle
+        Using Form7 As New FormGraphCircle
 
         'データ解析
         If analysis(0) = False Then Exit Sub
@@ -265,13 +266,14 @@ Partial Public Class FormSikakuana2
         End If
 
         Form7.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
     ''' Preview of the confirmation file, using the same steps as the other two previews.
     ''' </summary>
     Private Sub btnKakunin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim Form7 As New FormGraphCircle
+        Using Form7 As New FormGraphCircle
 
         'データ解析
         If analysis(0) = False Then Exit Sub
@@ -298,6 +300,7 @@ Partial Public Class FormSikakuana2
         End If
 
         Form7.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -218,7 +218,7 @@ Partial Public Class FormSikakuana2
             ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles BtnTimeA.Click
 
-        Dim f As New FormNcTime
+        Using f As New FormNcTime
 
         ' When analysis(0) is False the click does nothing and shows no message.
         If analysis(0) = True Then
@@ -247,13 +247,14 @@ Partial Public Class FormSikakuana2
             f.LblFile.Text = txtFile.Text
             f.ShowDialog()
         End If
+        End Using
     End Sub
 
     Private Sub BtnTimeS_Click( _
             ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles BtnTimeS.Click
 
-        Dim f As New FormNcTime
+        Using f As New FormNcTime
 
         If analysis(0) = True Then
             If Not File.Exists(FilePath2) Then
@@ -278,6 +279,7 @@ Partial Public Class FormSikakuana2
             f.LblFile.Text = txtFile2.Text
             f.ShowDialog()
         End If
+        End Using
     End Sub
 
     Private Sub btnWrite_Click( _
@@ -339,8 +341,9 @@ Partial Public Class FormSikakuana2
             ByVal sender As System.Object, _
             ByVal e As System.EventArgs) Handles BtnSet.Click
 
-        Dim f As New FormDeepSet
+        Using f As New FormDeepSet
         f.ShowDialog()
+        End Using
     End Sub
 
     Private Sub RbnDeepYes_CheckedChanged( _

@@ -202,7 +202,7 @@ Partial Public Class FormSumitori
 
     Private Sub BtnDisp_Click(sender As Object, e As EventArgs) Handles BtnDisp.Click
 
-        Dim frmshow As New FormGraphSumitori
+        Using frmshow As New FormGraphSumitori
 
         Dim ret As Boolean
 
@@ -241,10 +241,11 @@ Partial Public Class FormSumitori
             frmshow.ShowDialog()
         End If
 
+        End Using
     End Sub
 
     Private Sub BtnDisp2_Click(sender As Object, e As EventArgs) Handles BtnDisp2.Click
-        Dim frmshow As New FormGraphSumitori
+        Using frmshow As New FormGraphSumitori
 
         Dim ret As Boolean
 
@@ -281,10 +282,11 @@ Partial Public Class FormSumitori
             End If
             frmshow.ShowDialog()
         End If
+        End Using
     End Sub
 
     Private Sub btnKakunin_Click(sender As Object, e As EventArgs) Handles btnKakunin.Click
-        Dim frmshow As New FormGraphSumitori
+        Using frmshow As New FormGraphSumitori
 
         Dim ret As Boolean
 
@@ -322,9 +324,10 @@ Partial Public Class FormSumitori
             frmshow.ShowDialog()
         End If
 
+        End Using
     End Sub
     Private Sub BtnTimeA_Click(sender As Object, e As EventArgs) Handles BtnTimeA.Click
-        Dim frmshow As New FormNcTime
+        Using frmshow As New FormNcTime
         If analysis(0) = False Then Return
         If Not File.Exists(FilePath) Then
             If English Then
@@ -345,10 +348,11 @@ Partial Public Class FormSumitori
         End If
         frmshow.LblFile.Text = txtFile.Text
         frmshow.ShowDialog()
+        End Using
     End Sub
 
     Private Sub BtnTimeS_Click(sender As Object, e As EventArgs) Handles BtnTimeS.Click
-        Dim frmshow As New FormNcTime
+        Using frmshow As New FormNcTime
         If analysis(0) = False Then Return
         If Not File.Exists(FilePath2) Then
             If English Then
@@ -369,6 +373,7 @@ Partial Public Class FormSumitori
         End If
         frmshow.LblFile.Text = txtFile2.Text
         frmshow.ShowDialog()
+        End Using
     End Sub
 
     '****図形表示のための属性を求める*****

@@ -181,7 +181,7 @@ Partial Public Class FormUmizo
 
     Private Sub BtnDisp_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles BtnDisp.Click
-        Dim FormGZ As New FormGraphCircle()
+        Using FormGZ As New FormGraphCircle()
         Dim flag As Integer
         ' analysis(0) must succeed before any file check or plotting; it is the step that leaves
         ' the preview with up to date values.
@@ -217,11 +217,12 @@ Partial Public Class FormUmizo
 
         FormGZ.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, _
                                ByVal e As System.EventArgs) Handles BtnDisp2.Click
-        Dim FormGZ As New FormGraphCircle()
+        Using FormGZ As New FormGraphCircle()
         Dim flag As Integer
         If analysis(0) = False Then
             Exit Sub
@@ -253,11 +254,12 @@ Partial Public Class FormUmizo
 
         FormGZ.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub btnKakunin_Click(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) Handles btnKakunin.Click
-        Dim FormGZ As New FormGraphCircle()
+        Using FormGZ As New FormGraphCircle()
         Dim flag As Integer
 
         If analysis(0) = False Then
@@ -289,6 +291,7 @@ Partial Public Class FormUmizo
 
         FormGZ.ShowDialog()
 
+        End Using
     End Sub
 
     Private Sub ZukeiPlot(ByVal flag As Integer)

@@ -54,7 +54,7 @@ Partial Public Class FormUmizo
 
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
 
-        Dim FormNcTime As New FormNcTime
+        Using FormNcTime As New FormNcTime
 
         ' When analysis(0) is False, nothing happens and no message is shown.
         If analysis(0) Then    'ＦＯＲＭ＿ＬＯＡＤ　時のＮＣ解析
@@ -84,11 +84,12 @@ Partial Public Class FormUmizo
 
         End If
 
+        End Using
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
 
-        Dim FormNcTime As New FormNcTime
+        Using FormNcTime As New FormNcTime
 
         If analysis(0) Then    'ＦＯＲＭ＿ＬＯＡＤ　時のＮＣ解析
 
@@ -116,6 +117,7 @@ Partial Public Class FormUmizo
 
         End If
 
+        End Using
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
