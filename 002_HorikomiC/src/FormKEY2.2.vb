@@ -21,6 +21,13 @@ Partial Public Class FormKey2
                 MsgBox("空白のデータがあります。水色以外の空白部分を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
             End If
             Return False
+        ElseIf Not IsNumeric(txtZrapid.Text) Or Not IsNumeric(txtRr.Text) Or Not IsNumeric(txtZFchange.Text) Or Not IsNumeric(txtDia.Text) Or Not IsNumeric(txtD.Text) Or Not IsNumeric(txtFeed.Text) Or Not IsNumeric(txtSpeed.Text) Or Not IsNumeric(txtPitch.Text) Or Not IsNumeric(txtDia2.Text) Or Not IsNumeric(txtD2.Text) Or Not IsNumeric(txtFeed2.Text) Or Not IsNumeric(txtSpeed2.Text) Or Not IsNumeric(txtKaisu.Text) Then
+            If English Then
+                MsgBox("There is a non-numeric value. Input numbers only.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Return False
         Else
             CutterD = txtDia.Text
             If CutterD <= 0 Then

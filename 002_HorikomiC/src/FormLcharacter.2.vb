@@ -4,14 +4,24 @@ Partial Public Class FormLcharacter
     '分析　チェック
     Private Function analysis(ByVal ist As Integer) As Boolean
 
-        ' Every required field is tested for blank before any CDbl or CInt call. Non-numeric text
-        ' still raises InvalidCastException there, which the Try in btnExe_Click reports.
+        ' Every required field is tested for blank, then for non-numeric text, before any CDbl or
+        ' CInt call.
         If txtZrapid.Text = "" Or txtRH.Text = "" Or txtFH.Text = "" Or txtZFchange.Text = "" Or txtYoko.Text = "" Or txtTate.Text = "" Or txtCornerR.Text = "" Or txtAppr.Text = "" Or txtDia.Text = "" _
             Or txtD.Text = "" Or txtFeed.Text = "" Or txtSpeed.Text = "" Or txtPitch.Text = "" Or txtD2.Text = "" Or txtFeed2.Text = "" Or txtSpeed2.Text = "" Or txtKaisu.Text = "" Then
             If English = True Then
                 MsgBox("Fill out the Blank, except light blue blank.", , "Error!")
             Else
                 MsgBox("空白のデータがあります。水色以外の空白部分を入力してください。", , "エラー！")
+            End If
+            Return False
+        End If
+
+        If Not IsNumeric(txtZrapid.Text) Or Not IsNumeric(txtRH.Text) Or Not IsNumeric(txtFH.Text) Or Not IsNumeric(txtZFchange.Text) Or Not IsNumeric(txtYoko.Text) Or Not IsNumeric(txtTate.Text) Or Not IsNumeric(txtCornerR.Text) Or Not IsNumeric(txtAppr.Text) Or Not IsNumeric(txtDia.Text) _
+            Or Not IsNumeric(txtD.Text) Or Not IsNumeric(txtFeed.Text) Or Not IsNumeric(txtSpeed.Text) Or Not IsNumeric(txtPitch.Text) Or Not IsNumeric(txtD2.Text) Or Not IsNumeric(txtFeed2.Text) Or Not IsNumeric(txtSpeed2.Text) Or Not IsNumeric(txtKaisu.Text) Then
+            If English = True Then
+                MsgBox("There is a non-numeric value. Input numbers only.", , "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", , "エラー！")
             End If
             Return False
         End If

@@ -6,8 +6,8 @@ Partial Public Class FormLine
     ''' <summary>
     ''' Checks every form field and copies it into the shared fields the generators use, stopping at
     ''' the first failure. An ist of 1 means an interactive run, which shows the strip dialog and
-    ''' the row-count message. CDbl or CInt on text that is not a number throws here, and
-    ''' btnExe_Click's Catch reports it.
+    ''' the row-count message. Text that is not a number is refused with a message before any
+    ''' CDbl or CInt.
     ''' </summary>
     Private Function analysis(ByVal ist As Integer) As Boolean
 
@@ -18,6 +18,18 @@ Partial Public Class FormLine
                 MsgBox("Fill out the Blank, except light blue blank.", MsgBoxStyle.OkOnly, "Error!")
             Else
                 MsgBox("空白のデータがあります。水色以外の空白部分を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+
+            Return False
+        End If
+
+        If Not IsNumeric(txtZrapid.Text) Or Not IsNumeric(txtRH.Text) Or Not IsNumeric(txtFH.Text) Or Not IsNumeric(txtZFchange.Text) Or Not IsNumeric(txtYoko.Text) _
+                Or Not IsNumeric(txtTate.Text) Or Not IsNumeric(txtAppr.Text) Or Not IsNumeric(txtDia.Text) Or Not IsNumeric(txtD.Text) Or Not IsNumeric(txtFeed.Text) Or Not IsNumeric(txtSpeed.Text) Or Not IsNumeric(txtPitch.Text) _
+                Or Not IsNumeric(txtD2.Text) Or Not IsNumeric(txtFeed2.Text) Or Not IsNumeric(txtSpeed2.Text) Or Not IsNumeric(txtKaisu.Text) Then
+            If English Then
+                MsgBox("There is a non-numeric value. Input numbers only.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", MsgBoxStyle.OkOnly, "エラー！")
             End If
 
             Return False

@@ -25,6 +25,21 @@ Partial Public Class FormNagaAna
             Return False : Exit Function
         End If
 
+        If Not IsNumeric(txtZrapid.Text) Or Not IsNumeric(txtRr.Text) Or Not IsNumeric(txtRH.Text) Or _
+            Not IsNumeric(txtFH.Text) Or Not IsNumeric(txtZFchange.Text) Or Not IsNumeric(txtYoko.Text) Or Not IsNumeric(txtTate.Text) Or _
+            Not IsNumeric(txtDia.Text) Or Not IsNumeric(txtD.Text) Or _
+            Not IsNumeric(txtFeed.Text) Or Not IsNumeric(txtSpeed.Text) Or _
+            Not IsNumeric(txtPitch.Text) Or Not IsNumeric(txtD2.Text) Or _
+            Not IsNumeric(txtFeed2.Text) Or Not IsNumeric(txtSpeed2.Text) Or _
+            Not IsNumeric(txtKaisu.Text) Then
+            If English = True Then
+                MsgBox("There is a non-numeric value. Input numbers only.", , "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", , "エラー！")
+            End If
+            Return False : Exit Function
+        End If
+
         '工具径サン
         CutterD = txtDia.Text
         If CutterD <= 0.0# Then

@@ -22,6 +22,20 @@ Partial Public Class FormOpenSikaku
             Return False
         End If
 
+        If Not IsNumeric(txtZrapid.Text) Or Not IsNumeric(txtRH.Text) Or Not IsNumeric(txtFH.Text) _
+            Or Not IsNumeric(txtZFchange.Text) Or Not IsNumeric(txtYoko.Text) Or Not IsNumeric(txtTate.Text) Or Not IsNumeric(txtCornerR.Text) _
+            Or Not IsNumeric(TextApproach.Text) Or Not IsNumeric(txtDia.Text) _
+            Or Not IsNumeric(txtD.Text) Or Not IsNumeric(txtFeed.Text) Or Not IsNumeric(txtSpeed.Text) _
+            Or Not IsNumeric(txtPitch.Text) Or Not IsNumeric(txtD2.Text) _
+            Or Not IsNumeric(txtFeed2.Text) Or Not IsNumeric(txtSpeed2.Text) Or Not IsNumeric(txtKaisu.Text) Then
+            If English = True Then
+                MsgBox("There is a non-numeric value. Input numbers only.", , "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", , "エラー！")
+            End If
+            Return False
+        End If
+
         CutterD = txtDia.Text
         If CutterD <= 0 Then
             If English = True Then

@@ -23,6 +23,19 @@ Partial Public Class FormSikakuana2
             Exit Function
         End If
 
+        If Not IsNumeric(txtZrapid.Text) Or Not IsNumeric(txtRr.Text) Or Not IsNumeric(txtZFchange.Text) Or _
+            Not IsNumeric(txtDia.Text) Or Not IsNumeric(txtD.Text) Or Not IsNumeric(txtFeed.Text) Or Not IsNumeric(txtSpeed.Text) Or Not IsNumeric(txtPitch.Text) _
+            Or Not IsNumeric(txtD2.Text) Or Not IsNumeric(txtFeed2.Text) Or Not IsNumeric(txtSpeed2.Text) Or Not IsNumeric(txtKaisu.Text) Then
+
+            If English = True Then
+                MsgBox("There is a non-numeric value. Input numbers only.", , "Error!")
+            Else
+                MsgBox("数値以外のデータがあります。数値を入力してください。", , "エラー！")
+            End If
+            analysis = False
+            Exit Function
+        End If
+
         CutterD = txtDia.Text
         If CutterD <= 0 Then
             If English = True Then
