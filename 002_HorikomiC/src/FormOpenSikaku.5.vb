@@ -121,6 +121,7 @@ Partial Public Class FormOpenSikaku
             Exit Sub
         End If
         '       ----------------------
+        Try
         If TextZ.Text <> "" Then in1 = CDbl(TextZ.Text)
         If TextA.Text <> "" Then in2 = CDbl(TextA.Text)
         ' Num is shared with ZukeiPlot, which loops over rows 0 to Num - 1, so this handler also
@@ -137,6 +138,10 @@ Partial Public Class FormOpenSikaku
             If Xv = 0 And Yv = 0 And Zv = 0 And Av = 0 Then Exit For
             Num = Num + 1
         Next ii
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
         '       ----------------------
         If Num = 0 Then
             If English Then

@@ -131,10 +131,6 @@ Partial Public Class FormSikakuana
             If TextA.Text <> "" Then
                 A1 = TextA.Text
             End If
-        Catch ex As Exception
-            MsgBox(ex.Message)
-            Exit Sub
-        End Try
 
         ' Counting stops at the first row whose four values are all zero. Rows after it are
         ' neither counted nor changed. An empty cell such as the new-row line converts to 0, so it
@@ -151,6 +147,10 @@ Partial Public Class FormSikakuana
             End If
             Num = Num + 1
         Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         If Num = 0 Then
             If English = True Then

@@ -132,12 +132,25 @@ Partial Public Class FormSikakuana2
             Exit Sub
         End If
 
+        If (TextZ.Text <> "" And Not IsNumeric(TextZ.Text)) Or (TextA.Text <> "" And Not IsNumeric(TextA.Text)) Or _
+            (TextW.Text <> "" And Not IsNumeric(TextW.Text)) Or (TextH.Text <> "" And Not IsNumeric(TextH.Text)) Or _
+            (textCR.Text <> "" And Not IsNumeric(textCR.Text)) Or (TextR.Text <> "" And Not IsNumeric(TextR.Text)) Or _
+            (TextF.Text <> "" And Not IsNumeric(TextF.Text)) Then
+            If English = True Then
+                MsgBox("The value is not a number.", , "Error!")
+            Else
+                MsgBox("数値を入力してください。", , "エラー！")
+            End If
+            Exit Sub
+        End If
+
         Num = 0
         Num2 = DataGridView1.RowCount
 
         Dim i As Integer
         Dim z As Double
 
+        Try
         ' A cell holding Nothing converts to 0, so a blank row ends the count; text that is not a
         ' number throws instead.
         For i = 0 To Num2 - 1
@@ -161,6 +174,10 @@ Partial Public Class FormSikakuana2
             Num = Num + 1
 
         Next i
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
+        End Try
 
         If Num = 0 Then
             If English = True Then

@@ -389,10 +389,6 @@ Partial Public Class FormUmizo
             If TextA.Text <> "" Then
                 TA = TextA.Text
             End If
-            Catch ex As Exception
-                MsgBox(ex.Message)
-                Exit Sub
-            End Try
 
 
             Num = 0
@@ -416,6 +412,10 @@ Partial Public Class FormUmizo
                 End If
 
             Next I
+            Catch ex As Exception
+                MsgBox(ex.Message)
+                Exit Sub
+            End Try
 
             If Num = 0 Then
                 If English Then
