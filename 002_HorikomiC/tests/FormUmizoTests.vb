@@ -98,6 +98,20 @@ Public Class FormUmizoTests
     End Sub
 
     <Fact>
+    Public Sub NonNumericEntryIsRefused()
+        Dim dir As String = NewDir()
+        Dim f As FormUmizo = OpenFilled(dir)
+        f.txtPitch.Text = "x"
+        Using d As New Dialogs
+            f.btnExe.PerformClick()
+            Assert.Equal({"数値以外のデータがあります。数値を入力してください。"}, d.Messages)
+        End Using
+        Assert.Empty(Directory.GetFiles(dir))
+        f.Close()
+        Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
     Public Sub PreviewsDrawOutlineAndToolPath()
         Dim dir As String = NewDir()
         Using f As FormUmizo = OpenFilled(dir), d As New Dialogs
