@@ -53,7 +53,7 @@ Public Class Dialog4kaku2
         Me.Close()
     End Sub
 
-    Private Sub Dialog4kaku_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Dialog4kaku2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If English Then
             Me.Text = "Selection of Cutting method."
             Label1.Text = "Choose All or Outside."

@@ -166,7 +166,7 @@ Public Class FormGetCenter
 
     End Sub
 
-    Private Sub FormAngle_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormGetCenter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' * フォームのロードイベント　　英語化
         If English = True Then
             ' This overrides the designer's Japanese text only when English is set.

@@ -31,7 +31,7 @@ Public Class FormGraphSumitori
     ''' Starts in the XY plane (type 1, no view rotation) with all four layers on. The English flag
     ''' swaps the Japanese labels.
     ''' </summary>
-    Private Sub FormGraphCirlce_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormGraphSumitori_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         icl = True  'カーラインＯＮフラグ
         ictr = True 'センターラインＯＮフラグ

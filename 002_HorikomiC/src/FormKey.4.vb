@@ -85,10 +85,10 @@ Partial Public Class FormKey
     End Sub
 
     ''' <summary>
-    ''' The line order here must match the read order in FormCirDown_Load exactly. Adding a field
+    ''' The line order here must match the read order in FormKey_Load exactly. Adding a field
     ''' means changing both.
     ''' </summary>
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormKey_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim sw As New System.IO.StreamWriter(Curdr & "\Keymizo.ini")
             sw.WriteLine(txtDia.Text)
@@ -161,7 +161,7 @@ Partial Public Class FormKey
         End Try
     End Sub
 
-    Private Sub FormCirDown_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormKey_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'カレントディレクトリ
 
         Curdr = System.Windows.Forms.Application.StartupPath

@@ -148,10 +148,10 @@ Partial Public Class FormKey2
         Me.Close()
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormKey2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim i As Integer
-            ' Line order must match the read order in FormCirDown_Load exactly: thirteen text
+            ' Line order must match the read order in FormKey2_Load exactly: thirteen text
             ' fields, three flags, then four paths. The file is overwritten on every close.
             Dim sr As New System.IO.StreamWriter(Curdr & "\Keymizo2.ini")
             sr.WriteLine(txtDia.Text)
@@ -234,7 +234,7 @@ Partial Public Class FormKey2
 
     End Sub
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormKey2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Set before the Try so both file paths and the error messages have it.
         Curdr = Application.StartupPath
         Try

@@ -426,7 +426,7 @@ Partial Public Class FormLcharacter
         Close()
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormLcharacter_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim fw As StreamWriter
             Dim swd As StreamWriter

@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class FormLcharacter
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormLcharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Curdr is the folder the program was started from, so both .ini files and File9 live
         ' beside the executable rather than in the working directory.

@@ -206,11 +206,11 @@ Partial Public Class FormLine
         Me.Close()
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormLine_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim di As Integer
             Dim swo As System.IO.StreamWriter    'LineOff.ini
-            ' The order of these lines must match the reads in FormCirDown_Load. It is sixteen
+            ' The order of these lines must match the reads in FormLine_Load. It is sixteen
             ' text fields, then the G92, unit, NC and return-height flags, then the folder and
             ' three file names.
             swo = New System.IO.StreamWriter(Curdr & "\" & "LineOff.ini") '書き込み用ファイルを開く
@@ -273,7 +273,7 @@ Partial Public Class FormLine
 
     End Sub
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormLine_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Set before the Try so the closing handler still saves next to the program even if
         ' reading fails.
         Curdr = System.Windows.Forms.Application.StartupPath

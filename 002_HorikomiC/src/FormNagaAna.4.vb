@@ -223,10 +223,10 @@ Partial Public Class FormNagaAna
     End Sub
 
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormNagaAna_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' The settings file is read back by position, so these lines must stay in the same
-            ' order as the reads in FormCirDown_Load.
+            ' order as the reads in FormNagaAna_Load.
             Dim swd As StreamWriter = New StreamWriter(Curdr + "\Nagaana.ini")
             swd.WriteLine(txtDia.Text)
             swd.WriteLine(txtD.Text)
@@ -298,7 +298,7 @@ Partial Public Class FormNagaAna
         End Try
     End Sub
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormNagaAna_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Curdr is set before the Try block, so the error messages can show the folder.
         Curdr = Application.StartupPath
         Try

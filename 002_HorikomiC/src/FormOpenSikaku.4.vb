@@ -196,12 +196,12 @@ Partial Public Class FormOpenSikaku
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormOpenSikaku_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Try
             Dim i As Integer
             Dim buf As String
-            ' The write order here is the read order in FormCirDown_Load: fourteen tool and height
+            ' The write order here is the read order in FormOpenSikaku_Load: fourteen tool and height
             ' fields, Yoko, Tate, CornerR, four option flags, then the folder and three file
             ' names, 25 lines in all. Adding or moving a field means changing both places.
             Dim op As New StreamWriter(Curdr & "\Konoji.ini")
@@ -312,7 +312,7 @@ Partial Public Class FormOpenSikaku
         End Try
 
     End Sub
-    Private Sub FormCirDown_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormOpenSikaku_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Both settings files are read from and written to the program's startup folder.
         Curdr = Application.StartupPath
         Try

@@ -3,7 +3,7 @@ Partial Public Class FormSikakuana
 
 
     'フォームロード
-    Private Sub FormCirDown_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormSikakuana_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Dim Reader As System.IO.StreamReader = Nothing
         Dim buf As String
         Dim Num As Integer

@@ -264,7 +264,7 @@ Partial Public Class FormSikakuana2
     ''' <summary>
     ''' This handles MyBase.FormClosing, so settings are saved on every close, including Cancel.
     ''' </summary>
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub FormSikakuana2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             Dim fs As StreamWriter
             ' The line order here is the file format, and the reader must take the same lines in

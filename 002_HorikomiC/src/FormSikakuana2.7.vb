@@ -10,7 +10,7 @@ Partial Public Class FormSikakuana2
     ''' Restores settings and grid rows from two files beside the executable; if either file is
     ''' missing, that part is skipped and the controls keep their designer values.
     ''' </summary>
-    Private Sub FormCirDown_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormSikakuana2_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Curdr = Application.StartupPath
         ' One handler covers both files and the label switch, so a failure part way leaves the
         ' fields read so far in place and skips everything after, including the English labels.

@@ -450,7 +450,7 @@ Partial Public Class FormSumitori
         End Try
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormSumitori_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim i As Integer
             '---書き込み用ファイルオープン---'

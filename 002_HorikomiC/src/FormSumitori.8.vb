@@ -10,7 +10,7 @@ Partial Public Class FormSumitori
     ''' Sumitori.ini is positional, one value per line in exactly the order read below, so inserting
     ''' or dropping a line shifts every later field onto the wrong control.
     ''' </summary>
-    Private Sub FormCirDown_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormSumitori_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim sr As StreamReader = Nothing
         Dim senddata As String
 

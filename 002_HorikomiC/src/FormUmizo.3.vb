@@ -380,7 +380,7 @@ Partial Public Class FormUmizo
     ''' Saves the settings to Umizo.ini and the position list to UmizoData.ini under Curdr. The line
     ''' order is the file format, so inserting or moving a line shifts every later value.
     ''' </summary>
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormUmizo_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Dim s As System.IO.StreamWriter = Nothing
         Try

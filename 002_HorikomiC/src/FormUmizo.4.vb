@@ -7,7 +7,7 @@ Imports System.Math
 Partial Public Class FormUmizo
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, _
+    Private Sub FormUmizo_Load(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Fn As String 'ファイル名の格納
         Dim N As Integer
