@@ -239,7 +239,7 @@ Partial Public Class FormKey
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double)
         Dim ii(6) As Integer
         Dim TateL, YokoL, Scut, kak, su As Double
-        Dim kak2 As Double = 1.41421356
+        Dim root2 As Double = 1.41421356
         Dim ys(6) As Double
         Dim kak3 As Double
 
@@ -268,7 +268,7 @@ Partial Public Class FormKey
         bxy(3) = 0
         '座標初期化
 
-        kak = su / kak2
+        kak = su / root2
         xy1(1) = kak
         xy1(2) = TateL - su + kak
         gorot(xy1)

@@ -298,7 +298,7 @@ Partial Public Class FormSikakuana
     ''' arc at the top middle, through the four corner arcs, and back.
     ''' </summary>
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double, ByVal ist As Int32)
-        Dim sIN45 As Double
+        Dim root2 As Double
         Dim geta(6) As Int32
         Dim cL As Double
         Dim cxyz(6) As Double
@@ -308,7 +308,7 @@ Partial Public Class FormSikakuana
         Dim tate2 As Double
         Dim yoko2 As Double
 
-        sIN45 = 1.41421356
+        root2 = 1.41421356
 
 
         ' Corner radius of the tool-centre path. It is clamped to 0 when the cutter radius is
@@ -340,7 +340,7 @@ Partial Public Class FormSikakuana
 
         ' Dividing by √2 gives the 45° leg of a radius-er arc, e.g. er = 2 gives tw ≈ 1.414. xy1
         ' and xy11 then sit exactly er from cnt1, on either side of xy2.
-        tw = er / sIN45
+        tw = er / root2
 
         xy1(1) = tw
         xy1(2) = tate2 - er + tw

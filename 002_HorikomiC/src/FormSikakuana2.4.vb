@@ -387,7 +387,7 @@ Partial Public Class FormSikakuana2
 
 
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double, ByVal ist As Integer)
-        Dim c45 As Double = 1.41421356
+        Dim root2 As Double = 1.41421356
         Dim gs(6) As Integer
         Dim kaku(6) As Double
         ' This local CornerR hides the form field of the same name. Inside Kakudo it is the
@@ -430,7 +430,7 @@ Partial Public Class FormSikakuana2
 
         ' BeriB is ApprR divided by the square root of 2, the 45 degree offset. With ApprR 2 it is
         ' about 1.414, which puts xy1 and xy11 exactly ApprR away from cnt1.
-        BeriB = ApprR / c45
+        BeriB = ApprR / root2
 
         'アプローチ
         xy1(1) = BeriB
