@@ -237,10 +237,10 @@ Partial Public Class FormKey
     End Sub
 
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double)
-        Dim ii(6) As Integer
+        Dim ia(6) As Integer
         Dim TateL, YokoL, Scut, kak, su As Double
         Dim root2 As Double = 1.41421356
-        Dim ys(6) As Double
+        Dim angL(6) As Double
         Dim kak3 As Double
 
         ' Tool-center offsets. For Tate 20, Yoko 40, Nokoshi 0.5 and CutR 3, this gives Tt 19 and
@@ -258,10 +258,10 @@ Partial Public Class FormKey
             su = AprR - CutA
         End If
 
-        ii(1) = 1
-        ii(2) = 0
-        ys(1) = Angle
-        rot3dp(ii, ys)
+        ia(1) = 1
+        ia(2) = 0
+        angL(1) = Angle
+        rot3dp(ia, angL)
 
         bxy(1) = 0
         bxy(2) = 0

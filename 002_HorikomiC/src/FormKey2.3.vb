@@ -213,7 +213,7 @@ Partial Public Class FormKey2
 
         Dim sq2 As Double : sq2 = 1.41421356
 
-        Dim rp(6) As Integer
+        Dim ia(6) As Integer
         Dim ad(6) As Double
 
         Dim RoughHM As Double
@@ -231,8 +231,8 @@ Partial Public Class FormKey2
             aprc = AprR - CutA
         End If
 
-        rp(1) = 1 : rp(2) = 0 : ad(1) = Angle
-        rot3dp(rp, ad)
+        ia(1) = 1 : ia(2) = 0 : ad(1) = Angle
+        rot3dp(ia, ad)
         bxy(1) = 0 : bxy(2) = 0 : bxy(3) = 0
 
         ' Example from NagaAra with Tate 10, Yoko 30, Nokoshi 0.5 and CutR 3: TateA is 9,

@@ -84,16 +84,16 @@ Partial Public Class FormLcharacter
 
     '座標を計算
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double)
-        Dim dn(6) As Integer
+        Dim ia(6) As Integer
         Dim an(6) As Double
         Dim yoko2 As Double, tate2 As Double
         Dim Rcorner As Double, Rtate As Double, Ryoko As Double
-        dn(1) = 1
-        dn(2) = 0
+        ia(1) = 1
+        ia(2) = 0
         an(1) = Angle
         ' rot3dp is called with Angle before any point is built. Every point below, the arc centre
         ' included, goes through gorot.
-        rot3dp(dn, an)
+        rot3dp(ia, an)
         bxy(1) = 0
         bxy(2) = 0
         bxy(3) = 0

@@ -455,12 +455,12 @@ Partial Public Class FormLine
     ''' they are not sized here.
     ''' </summary>
     Private Sub Kakudo(ByVal TateA As Double, ByVal Yokof As Integer, ByVal CutA As Double)
-        Dim flag(6) As Integer
-        Dim depth(6) As Double
-        flag(1) = 1 : flag(2) = 0
-        depth(1) = Angle
+        Dim ia(6) As Integer
+        Dim angL(6) As Double
+        ia(1) = 1 : ia(2) = 0
+        angL(1) = Angle
         ' The rotation is set from Angle before any point is placed; gorot below depends on it.
-        rot3dp(flag, depth)
+        rot3dp(ia, angL)
         bxy(1) = 0 : bxy(2) = 0 : bxy(3) = 0
 
         ' xy1 and xy4 are the approach points at height AprR2, at X 0 and X Yoko. They do not

@@ -267,7 +267,7 @@ Partial Public Class FormNagaAna
     ByVal CornerA As Double, ByVal CutA As Double, ByVal ist As Integer)
         Dim root2 As Double = 1.41421356
         Dim appX As Double
-        Dim kaku(6) As Integer
+        Dim ia(6) As Integer
         Dim kouten As Double
         Dim appR As Double
         Dim ang(6) As Double
@@ -281,12 +281,12 @@ Partial Public Class FormNagaAna
             appR = AprR - CutA
         End If
 
-        kaku(1) = 1
-        kaku(2) = 0
+        ia(1) = 1
+        ia(2) = 0
         ' Angle must already hold the current hole's angle. Every point below goes through gorot
         ' after this setup, and bxy is zeroed so nothing is offset beyond that.
         ang(1) = Angle
-        rot3dp(kaku, ang)
+        rot3dp(ia, ang)
 
         bxy(1) = 0
         bxy(2) = 0

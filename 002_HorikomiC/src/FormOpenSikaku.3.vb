@@ -243,10 +243,10 @@ Partial Public Class FormOpenSikaku
 
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double)
 
-        Dim rotdeg(6) As Integer
+        Dim ia(6) As Integer
         Dim rotang(6) As Double
-        rotdeg(1) = 1 : rotdeg(2) = 0 : rotang(1) = Angle
-        rot3dp(rotdeg, rotang)
+        ia(1) = 1 : ia(2) = 0 : rotang(1) = Angle
+        rot3dp(ia, rotang)
         bxy(1) = 0 : bxy(2) = 0 : bxy(3) = 0
 
         Dim YokoC As Double

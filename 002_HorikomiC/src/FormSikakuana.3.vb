@@ -299,9 +299,9 @@ Partial Public Class FormSikakuana
     ''' </summary>
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double, ByVal ist As Int32)
         Dim root2 As Double
-        Dim geta(6) As Int32
+        Dim ia(6) As Int32
         Dim cL As Double
-        Dim cxyz(6) As Double
+        Dim angL(6) As Double
         Dim er As Double
         Dim tw As Double
         Dim xa As Double
@@ -323,10 +323,10 @@ Partial Public Class FormSikakuana
             er = AprR - CutA
         End If
 
-        geta(1) = 1
-        geta(2) = 0
-        cxyz(1) = Angle
-        rot3dp(geta, cxyz)
+        ia(1) = 1
+        ia(2) = 0
+        angL(1) = Angle
+        rot3dp(ia, angL)
         bxy(1) = 0.0#
         bxy(2) = 0.0#
         bxy(3) = 0.0#

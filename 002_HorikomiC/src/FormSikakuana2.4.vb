@@ -388,7 +388,7 @@ Partial Public Class FormSikakuana2
 
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double, ByVal ist As Integer)
         Dim root2 As Double = 1.41421356
-        Dim gs(6) As Integer
+        Dim ia(6) As Integer
         Dim kaku(6) As Double
         ' This local CornerR hides the form field of the same name. Inside Kakudo it is the
         ' tool-center corner radius, CornerA minus CutA, never below 0.
@@ -405,10 +405,10 @@ Partial Public Class FormSikakuana2
             ApprR = AprR - CutA
         End If
 
-        gs(1) = 1
-        gs(2) = 0
+        ia(1) = 1
+        ia(2) = 0
         kaku(1) = Angle
-        rot3dp(gs, kaku)
+        rot3dp(ia, kaku)
         bxy(1) = 0
         bxy(2) = 0
         bxy(3) = 0

@@ -63,12 +63,12 @@ Partial Public Class FormUmizo
     ''' the points of the previous ring.
     ''' </summary>
     Private Sub Kakudo(ByVal TateA As Double, ByVal YokoA As Double, ByVal CornerA As Double, ByVal CutA As Double)
-        Dim mode(6) As Integer
+        Dim ia(6) As Integer
         Dim sita(6) As Double
-        mode(1) = 1
-        mode(2) = 0
+        ia(1) = 1
+        ia(2) = 0
         sita(1) = Angle
-        rot3dp(mode, sita)
+        rot3dp(ia, sita)
 
         Dim yx, corner As Double
         bxy(1) = 0
