@@ -74,7 +74,7 @@ Public Class Circle
         If Math.Abs(rr - RadA) <= 0.00052 Or Math.Abs(rr - RadB) <= 0.00052 Then
             '“_‚Á‚Ä‚¢‚é ’l‚Ìè“x‚Å¡‚Ü‚Åd‚³‚©‚Áe‚édE‚Á‚Ä“ñä‚Á‚Ä¤‚Á¤Ä‚Ü‚¤‚Ì‚Ñ
             Dim sq As Pnt = RadL.Cpt - RadS.Cpt
-            sq = sq.Init
+            sq = sq.Unit
             ' If the small circle sits inside the large one, the touching point lies on the side
             ' away from the large centre.
             If rr < RadL.R Then
@@ -93,7 +93,7 @@ Public Class Circle
         i /= 2 * RadS.R * rr
         Dim rnum As Double = RadS.R * i
         Dim sq0 As Pnt = RadL.Cpt - RadS.Cpt
-        sq0 = sq0.Init
+        sq0 = sq0.Unit
         Dim pcntr1 As Pnt = RadS.Cpt + rnum * sq0
         ' This is the centre line turned a quarter turn counterclockwise, so which point becomes
         ' p1 depends on which circle is smaller.

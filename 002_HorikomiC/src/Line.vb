@@ -26,7 +26,7 @@ Public Class Line
     ''' The parallel at distance d: side 1 on the left of SP→EP, 2 on the right.
     ''' </summary>
     Public Function Para(ByVal side As Integer, ByVal d As Double) As Line
-        Dim u As Pnt = SPnt.Vect(EPnt).Init()
+        Dim u As Pnt = SPnt.Vect(EPnt).Unit()
         Dim n As Pnt = New Pnt(-u.Y, u.X)     '左側の法線
         If side = 2 Then n = -n
         Dim p1 As Pnt = SPnt + d * n

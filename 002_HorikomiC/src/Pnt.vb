@@ -35,12 +35,12 @@ Public Class Pnt
         PP(2) = PY
     End Sub
 
-    Public Function Init() As Pnt
+    Public Function Unit() As Pnt
         Dim lng, px1, py1 As Double
         lng = Math.Sqrt(PX * PX + PY * PY)
         px1 = PX / lng
         py1 = PY / lng
-        Init = New Pnt(px1, py1)
+        Unit = New Pnt(px1, py1)
 
     End Function
 
