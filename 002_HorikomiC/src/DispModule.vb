@@ -256,8 +256,9 @@ Module DispModule
         Try
             Do
                 Dim data As String = Ssr.ReadLine
-                If data Is Nothing OrElse CInt(data) = -9999 Then Exit Do
+                If data Is Nothing Then Exit Do
                 Dim code As Integer = CInt(data)
+                If code = -9999 Then Exit Do
                 Dim tokens() As String = Ssr.ReadLine.Split(" "c)
                 For i As Integer = 0 To tokens.Length - 1
                     c(i + 1) = Val(tokens(i))

@@ -50,7 +50,7 @@ Public Class FormDeepSet
                 lines(count) = s
             End If
         Next
-        If count > 20 Then
+        If count > UBound(DwellStr) Then
             If English Then
                 MsgBox("Up to 20 NC lines can be inserted.", , "Error!")
             Else

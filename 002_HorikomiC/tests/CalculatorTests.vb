@@ -3,7 +3,7 @@ Imports HorikomiC
 <Collection("UI")>
 Public Class CalculatorTests
 
-    ' Job 8: CALC turns the point (V1, V2) by the angle.
+    ' CALC turns the point (V1, V2) by the angle.
     <Fact>
     Public Sub AngleCalcTurnsThePoint()
         CommonModule.English = False
@@ -38,7 +38,7 @@ Public Class CalculatorTests
         End Using
     End Sub
 
-    ' Job 9: the centre of a 20 x 10 rectangle turned 90 degrees from corner 1 at (0, 0).
+    ' The centre of a 20 x 10 rectangle turned 90 degrees from corner 1 at (0, 0).
     <Fact>
     Public Sub GetCenterCalcGivesTheCentreFromOneCorner()
         CommonModule.English = False
