@@ -5,7 +5,7 @@ Partial Public Class FormKey2
 
     ''' <summary>
     ''' Writes each of the first Num grid rows twice to File9 under Curdr and to Area1: once at Z
-    ''' and once at the depth Sr. Each record is a code line and then a data line, and the file ends
+    ''' and once at the depth AftZ. Each record is a code line and then a data line, and the file ends
     ''' with -9999. A flag of 1 takes the depth from the R column; any other flag takes it from the
     ''' F column.
     ''' </summary>
@@ -32,12 +32,12 @@ Partial Public Class FormKey2
             ' of 6.
             CornerR = Hv / 2
 
-            Dim Sr As Double
+            Dim AftZ As Double
             If flag = 1 Then
-                ' For example, a Z of 0 and an R of 3 give an Sr of -3.
-                Sr = Zv - Rv
+                ' For example, a Z of 0 and an R of 3 give an AftZ of -3.
+                AftZ = Zv - Rv
             Else
-                Sr = Zv - Fv
+                AftZ = Zv - Fv
             End If
 
             Ssw.WriteLine("1014")
@@ -69,22 +69,22 @@ Partial Public Class FormKey2
             Ssw.WriteLine(Xv + cnt4(1) & " " & Yv + cnt4(2) & " " & CornerR & " " & 3 & " " & Xv + xy7(1) & " " & Yv + xy7(2) & " " & Zv & " " & Xv + xy10(1) & " " & Yv + xy10(2) & " " & Zv)
 
             'CutAdd
-            Area1.pnt(Xv + xy3(1) - CutA, Yv + xy3(2) + CutA, Sr)
-            ' This is the same widened outline at depth Sr.
-            Area1.pnt(Xv + xy6(1) - CutA, Yv + xy6(2) - CutA, Sr)
-            Area1.pnt(Xv + xy7(1) + CutA, Yv + xy7(2) - CutA, Sr)
-            Area1.pnt(Xv + xy10(1) + CutA, Yv + xy10(2) + CutA, Sr)
+            Area1.pnt(Xv + xy3(1) - CutA, Yv + xy3(2) + CutA, AftZ)
+            ' This is the same widened outline at depth AftZ.
+            Area1.pnt(Xv + xy6(1) - CutA, Yv + xy6(2) - CutA, AftZ)
+            Area1.pnt(Xv + xy7(1) + CutA, Yv + xy7(2) - CutA, AftZ)
+            Area1.pnt(Xv + xy10(1) + CutA, Yv + xy10(2) + CutA, AftZ)
 
             Ssw.WriteLine("1011")
-            Ssw.WriteLine(Xv + xy10(1) & " " & Yv + xy10(2) & " " & Sr & " " & Xv + xy3(1) & " " & Yv + xy3(2) & " " & Sr)
+            Ssw.WriteLine(Xv + xy10(1) & " " & Yv + xy10(2) & " " & AftZ & " " & Xv + xy3(1) & " " & Yv + xy3(2) & " " & AftZ)
             Ssw.WriteLine("1011")
-            Ssw.WriteLine(Xv + xy6(1) & " " & Yv + xy6(2) & " " & Sr & " " & Xv + xy7(1) & " " & Yv + xy7(2) & " " & Sr)
+            Ssw.WriteLine(Xv + xy6(1) & " " & Yv + xy6(2) & " " & AftZ & " " & Xv + xy7(1) & " " & Yv + xy7(2) & " " & AftZ)
 
 
             Ssw.WriteLine("-9988")
-            Ssw.WriteLine(Xv + cnt2(1) & " " & Yv + cnt2(2) & " " & CornerR & " " & 3 & " " & Xv + xy3(1) & " " & Yv + xy3(2) & " " & Sr & " " & Xv + xy6(1) & " " & Yv + xy6(2) & " " & Sr)
+            Ssw.WriteLine(Xv + cnt2(1) & " " & Yv + cnt2(2) & " " & CornerR & " " & 3 & " " & Xv + xy3(1) & " " & Yv + xy3(2) & " " & AftZ & " " & Xv + xy6(1) & " " & Yv + xy6(2) & " " & AftZ)
             Ssw.WriteLine("-9988")
-            Ssw.WriteLine(Xv + cnt4(1) & " " & Yv + cnt4(2) & " " & CornerR & " " & 3 & " " & Xv + xy7(1) & " " & Yv + xy7(2) & " " & Sr & " " & Xv + xy10(1) & " " & Yv + xy10(2) & " " & Sr)
+            Ssw.WriteLine(Xv + cnt4(1) & " " & Yv + cnt4(2) & " " & CornerR & " " & 3 & " " & Xv + xy7(1) & " " & Yv + xy7(2) & " " & AftZ & " " & Xv + xy10(1) & " " & Yv + xy10(2) & " " & AftZ)
         Next
 
         ' This end marker is written even when Num is 0.
@@ -216,7 +216,7 @@ Partial Public Class FormKey2
             Ssr = New StreamReader(fname)
 
             ' Only indexes 1 to 8 are copied into the grid; index 0 is not used.
-            Dim pmd(8) As Double
+            Dim p(8) As Double
             Dim s As String
             ' Writing starts at index RowCount - 1 and moves down one row for each line GetData
             ' accepts. Lines it rejects are skipped.
@@ -228,17 +228,17 @@ Partial Public Class FormKey2
                     Exit Do
                 End If
 
-                If GetData(Unit, NCflag, s, 8, pmd) = True Then
+                If GetData(Unit, NCflag, s, 8, p) = True Then
                     DataGridView1.Rows.Add()
 
-                    DataGridView1(0, cnt).Value = pmd(1)
-                    DataGridView1(1, cnt).Value = pmd(2)
-                    DataGridView1(2, cnt).Value = pmd(3)
-                    DataGridView1(3, cnt).Value = pmd(4)
-                    DataGridView1(4, cnt).Value = pmd(5)
-                    DataGridView1(5, cnt).Value = pmd(6)
-                    DataGridView1(6, cnt).Value = pmd(7)
-                    DataGridView1(7, cnt).Value = pmd(8)
+                    DataGridView1(0, cnt).Value = p(1)
+                    DataGridView1(1, cnt).Value = p(2)
+                    DataGridView1(2, cnt).Value = p(3)
+                    DataGridView1(3, cnt).Value = p(4)
+                    DataGridView1(4, cnt).Value = p(5)
+                    DataGridView1(5, cnt).Value = p(6)
+                    DataGridView1(6, cnt).Value = p(7)
+                    DataGridView1(7, cnt).Value = p(8)
 
                     cnt = cnt + 1
                 End If

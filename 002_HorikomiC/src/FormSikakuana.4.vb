@@ -5,7 +5,7 @@ Partial Public Class FormSikakuana
         Try
             swr.WriteLine("G00X" & Format(Xv, "0.000") & "Y" & Format(Yv, "0.000"))
 
-            Dim rate As Double = Pitch
+            Dim depth As Double = Pitch
             Dim sunPich As Double
             Dim ko As Double = DepthPich
             Dim chr As Integer
@@ -17,13 +17,13 @@ Partial Public Class FormSikakuana
                 mode = 0
             End If
             If mode = 1 Then
-                ' ko and rate are depths below Zv, counted positive downward; every Z written is
+                ' ko and depth are depths below Zv, counted positive downward; every Z written is
                 ' Zv minus a depth.
                 Do While ko <= RoughH
-                    ' rate is not reset between layers, so each layer continues one Pitch below
+                    ' depth is not reset between layers, so each layer continues one Pitch below
                     ' the previous layer's floor. The cap makes a layer thinner than Pitch get a
                     ' single step at its floor.
-                    If rate > ko Then rate = ko
+                    If depth > ko Then depth = ko
                     ' With ZFchange above zero, the rapid stops that far above the entry height
                     ' and the rest is fed with G01. At zero or below, the rapid goes straight to
                     ' the entry height.
@@ -51,7 +51,7 @@ Partial Public Class FormSikakuana
                     GoTo KA
 
 DA:
-                    swr.WriteLine("(--- Z " & Format(Zv - rate, "0.000") & " ---)")
+                    swr.WriteLine("(--- Z " & Format(Zv - depth, "0.000") & " ---)")
 
                     T = Tate - (Nokoshi * 2)
                     Y = Yoko - (Nokoshi * 2)
@@ -60,7 +60,7 @@ DA:
                     ' The Z word makes each step descend while feeding to xy3 along the first
                     ' side. It starts from wherever the approach or the previous contour left the
                     ' tool.
-                    swr.WriteLine("G01X" & Format(Xv + xy3(1), "0.000") & "Y" & Format(Yv + xy3(2), "0.000") & "Z" & Format(Zv - rate, "0.000"))
+                    swr.WriteLine("G01X" & Format(Xv + xy3(1), "0.000") & "Y" & Format(Yv + xy3(2), "0.000") & "Z" & Format(Zv - depth, "0.000"))
                     If Cr > CutR Then
                         swr.WriteLine("G03X" & Format(Xv + xy4(1), "0.000") & "Y" & Format(Yv + xy4(2), "0.000") & "I" & Format(cnt2(1) - xy3(1), "0.000") & "J" & Format(cnt2(2) - xy3(2), "0.000"))
                     End If
@@ -152,17 +152,17 @@ DA:
                     End If
 
                     ' The exact equality test works because the Else branch assigns ko itself.
-                    ' With Pitch 2 and ko 5, steps run at 2 and 4, then rate is set to 5. On the
-                    ' next update ko = rate pushes rate past ko, which ends the step loop.
-                    If ko - rate > Pitch Then
-                        rate += Pitch
-                    ElseIf ko = rate Then
-                        rate += Pitch
+                    ' With Pitch 2 and ko 5, steps run at 2 and 4, then depth is set to 5. On the
+                    ' next update ko = depth pushes depth past ko, which ends the step loop.
+                    If ko - depth > Pitch Then
+                        depth += Pitch
+                    ElseIf ko = depth Then
+                        depth += Pitch
                     Else
-                        rate = ko
+                        depth = ko
                     End If
 KA:
-                    If rate <= ko Then GoTo DA
+                    If depth <= ko Then GoTo DA
                     ' No Z word follows the last step, so the tool is still at depth ko. This pass
                     ' recuts the outer contour at the bottom once more, after any inner clearing.
                     swr.WriteLine("(-- LAST --)")
@@ -238,7 +238,7 @@ KA:
                 ' In the single-depth branch the entry is always at Zv, and steps go down to
                 ' RoughH.
                 If ZFchange > 0 Then sunPich = Zv + ZFchange Else sunPich = Zv
-                If rate > RoughH Then rate = RoughH
+                If depth > RoughH Then depth = RoughH
 
                 swr.WriteLine("G00Z" & Format(sunPich, "0.000"))
                 If ZFchange > 0 Then
@@ -256,14 +256,14 @@ KA:
                 GoTo KAA
 
 AA:
-                swr.WriteLine("(--- Z " & Format(Zv - rate, "0.000") & " ---)")
+                swr.WriteLine("(--- Z " & Format(Zv - depth, "0.000") & " ---)")
                 T = Tate - (Nokoshi * 2)
                 Y = Yoko - (Nokoshi * 2)
                 Cr = CornerR - Nokoshi
 
                 Call Kakudo(T, Y, Cr, CutR, 0)
 
-                swr.WriteLine("G01X" & Format(Xv + xy3(1), "0.000") & "Y" & Format(Yv + xy3(2), "0.000") & "Z" & Format(Zv - rate, "0.000"))
+                swr.WriteLine("G01X" & Format(Xv + xy3(1), "0.000") & "Y" & Format(Yv + xy3(2), "0.000") & "Z" & Format(Zv - depth, "0.000"))
                 If Cr > CutR Then
                     swr.WriteLine("G03X" & Format(Xv + xy4(1), "0.000") & "Y" & Format(Yv + xy4(2), "0.000") & "I" & Format(cnt2(1) - xy3(1), "0.000") & "J" & Format(cnt2(2) - xy3(2), "0.000"))
                 End If
@@ -340,17 +340,17 @@ AA:
 
                 ' This follows the layered rule with RoughH as the floor. Pitch 3 and RoughH 7
                 ' give steps at 3, 6 and 7.
-                If RoughH - rate > Pitch Then
-                    rate += Pitch
-                ElseIf RoughH = rate Then
-                    rate += Pitch
+                If RoughH - depth > Pitch Then
+                    depth += Pitch
+                ElseIf RoughH = depth Then
+                    depth += Pitch
                 Else
-                    rate = RoughH
+                    depth = RoughH
                 End If
 
 KAA:
 
-                If rate <= RoughH Then GoTo AA
+                If depth <= RoughH Then GoTo AA
 
                 ' As in the layered branch, this recuts the outer contour at RoughH without a Z
                 ' word.

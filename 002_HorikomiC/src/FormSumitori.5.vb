@@ -20,7 +20,7 @@ Partial Public Class FormSumitori
         ReDim Xc(12)
         ReDim Yc(12)
         Dim CRoughRY As Double
-        Dim Pitch, NokoshiX As Double
+        Dim PreRoughH, NokoshiX As Double
         Dim CornerR2 As Double
         Dim i, n As Integer
         Dim Zoku As Double
@@ -280,7 +280,7 @@ Partial Public Class FormSumitori
 
 
         If DataType = 1 Then
-            Pitch = Math.Min(CommonModule.Pitch, CommonModule.RoughH)
+            PreRoughH = Math.Min(CommonModule.Pitch, CommonModule.RoughH)
             ssw.WriteLine("G00X" + Format(Xv + Xc(2), "0.000") + "Y" + _
                 Format(Yv + Yc(2), "0.000"))
             ' With a positive ZFchange the tool rapids only to ZFchange above Zv and feeds the
@@ -296,15 +296,15 @@ Partial Public Class FormSumitori
             End If
             ' CommonModule.Pitch must be positive for this loop to end. If it exceeds RoughH, one
             ' pass is written, at RoughH.
-            Do While Pitch <= CommonModule.RoughH
-                ssw.WriteLine("(--- Z " + Format(Zv - Pitch, "0.000") + _
+            Do While PreRoughH <= CommonModule.RoughH
+                ssw.WriteLine("(--- Z " + Format(Zv - PreRoughH, "0.000") + _
                     " ---)")
                 If Apr2 > 0 Then
                     ' Z is given on the entry move, so the tool ramps down to the new depth on the
                     ' way to Xc(3).
                     ssw.WriteLine("G01X" + Format(Xv + Xc(3), "0.000") + _
                         "Y" + Format(Yv + Yc(3), "0.000") + "Z" + Format(Zv - _
-                        Pitch, "0.000"))
+                        PreRoughH, "0.000"))
                     ssw.WriteLine("G03X" + Format(Xv + Xc(4), "0.000") + _
                         "Y" + Format(Yv + Yc(4), "0.000") + "I" + Format( _
                        Xc(2) - Xc(3), "0.000") + "J" + Format(Yc(2) - Yc(3), _
@@ -312,7 +312,7 @@ Partial Public Class FormSumitori
                 Else
                     ssw.WriteLine("G01X" + Format(Xv + Xc(4), "0.000") + _
                         "Y" + Format(Yv + Yc(4), "0.000") + "Z" + _
-                        Format(Zv - Pitch, "0.000"))
+                        Format(Zv - PreRoughH, "0.000"))
                 End If
                 ssw.WriteLine("G01X" + Format(Xv + _
                     Xc(5), "0.000") + "Y" + _
@@ -341,18 +341,18 @@ Partial Public Class FormSumitori
                     Xc(12), "0.000") + "Y" + _
                     Format(Yv + Yc(12), "0.000"))
                 ' A full step is taken while more than one Pitch remains; otherwise the last pass
-                ' is clamped to RoughH so the bottom is cut exactly. Once Pitch equals RoughH it
+                ' is clamped to RoughH so the bottom is cut exactly. Once PreRoughH equals RoughH it
                 ' is pushed past it to end the loop. Example: Pitch 2 and RoughH 5 give passes at
                 ' 2, 4 and 5.
-                If CommonModule.RoughH - Pitch > CommonModule.Pitch Then
-                    Pitch = Pitch + CommonModule.Pitch
-                ElseIf CommonModule.RoughH = Pitch Then
-                    Pitch = Pitch + CommonModule.Pitch
+                If CommonModule.RoughH - PreRoughH > CommonModule.Pitch Then
+                    PreRoughH = PreRoughH + CommonModule.Pitch
+                ElseIf CommonModule.RoughH = PreRoughH Then
+                    PreRoughH = PreRoughH + CommonModule.Pitch
                 Else
-                    Pitch = CommonModule.RoughH
+                    PreRoughH = CommonModule.RoughH
                 End If
                 ' Return to the start point only when another depth follows.
-                If Pitch <= CommonModule.RoughH Then
+                If PreRoughH <= CommonModule.RoughH Then
                      ssw.WriteLine("G01X" + Format(Xv + Xc(2), "0.000") + _
                          "Y" + Format(Yv + Yc(2), "0.000"))
                 End If
