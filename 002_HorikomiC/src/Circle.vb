@@ -54,8 +54,8 @@ Public Class Circle
     ''' 2.
     ''' </summary>
     Public Function Intsect(ByVal Crcl2 As Circle, ByRef p1 As Pnt, ByRef p2 As Pnt) As Integer
-        Dim intsquare As Integer = 0
-        If (Rad <= 0 Or Crcl2.Rad <= 0) Then Return intsquare
+        Dim count As Integer = 0
+        If (Rad <= 0 Or Crcl2.Rad <= 0) Then Return count
         Dim RadA, RadB As Double
         Dim RadS, RadL As Circle
         If Rad <= Crcl2.R Then
@@ -82,10 +82,10 @@ Public Class Circle
             End If
             p1 = RadS.Cpt + RadS.R * sq
             p2 = p1
-            intsquare = 1
-            Return intsquare
+            count = 1
+            Return count
         End If
-        If rr > RadA Or rr < RadB Then Return intsquare
+        If rr > RadA Or rr < RadB Then Return count
         Dim i As Double
         ' This is the law of cosines at the small centre. With radii 3 and 4 and distance 5, i is
         ' 0.6, the foot is 1.8 along the centre line, and the half chord is 2.4.
@@ -107,8 +107,8 @@ Public Class Circle
         rnum = RadS.R * j
         p1 = pcntr1 + CType(rnum * sq90, Pnt)
         p2 = pcntr1 - CType(rnum * sq90, Pnt)
-        intsquare = 2
-        Return intsquare
+        count = 2
+        Return count
     End Function
 
 End Class

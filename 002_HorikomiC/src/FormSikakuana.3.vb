@@ -39,7 +39,7 @@ Partial Public Class FormSikakuana
             Dim kw As Double
             Dim cornerW As Double
             Dim k As Int32
-            Dim jHayasa2 As String
+            Dim zUpText As String
             Dim lDwell As String
 
             ' Header approach radius is the part of AprR beyond the cutter radius, or 0.
@@ -64,9 +64,9 @@ Partial Public Class FormSikakuana
             If DeepMode = 1 Then
 
                 If ZUpFlag = 1 Then
-                    jHayasa2 = Format(Zup, "0.00") & " UP"
+                    zUpText = Format(Zup, "0.00") & " UP"
                 Else
-                    jHayasa2 = "RAPID MOVE Z HEIGHT"
+                    zUpText = "RAPID MOVE Z HEIGHT"
                 End If
                 If DwellFlag = 1 Then
                     lDwell = ""
@@ -78,7 +78,7 @@ Partial Public Class FormSikakuana
                     lDwell = " NONE"
                 End If
                 swr.WriteLine("(CUT DEEP INTERMITTENT MODE)")
-                swr.WriteLine("(DEPTH AT 1 TIME: " & Format(DepthPich, "0.00") & "  Z UP POINT: " & jHayasa2 & "  INSERT:" & lDwell & " )")
+                swr.WriteLine("(DEPTH AT 1 TIME: " & Format(DepthPich, "0.00") & "  Z UP POINT: " & zUpText & "  INSERT:" & lDwell & " )")
 
             End If
             ' With G92 the current position is declared as X0 Y0 Z RapidZ. Otherwise Z is raised

@@ -369,14 +369,14 @@ Partial Public Class FormSumitori
             FilePath = OpenFileDialog1.FileName
             '//読込開始
             Dim i As Integer ' 記事のカウント　　
-            Dim Oo As Double = 0.0#
-            ' Oo is passed to GetData and is 1, 1/1000 or 1/100, depending on DataUnit.
+            Dim Unit As Double = 0.0#
+            ' Unit is passed to GetData and is 1, 1/1000 or 1/100, depending on DataUnit.
             If DataUnit = 2 Then
-                Oo = 1 / 1000
+                Unit = 1 / 1000
             ElseIf DataUnit = 3 Then
-                Oo = 1 / 100
+                Unit = 1 / 100
             Else
-                Oo = 1
+                Unit = 1
             End If
             Ssr = New StreamReader(FilePath)
             ' i starts at RowCount - 1, so each row from Rows.Add is the one filled. This holds
@@ -387,7 +387,7 @@ Partial Public Class FormSumitori
                 InData = Ssr.ReadLine
                 If InData Is Nothing Then Exit Do
                 '警告!掘込みE,掘込みCが読めない　　注意すること。
-                If GetData(Oo, NCflag, InData, 4, XYZA) = False Then Continue Do
+                If GetData(Unit, NCflag, InData, 4, XYZA) = False Then Continue Do
                 ' All-zero lines are dropped because such a row ends the row count in btnInputZ.
                 If XYZA(1) = 0 And XYZA(2) = 0 And XYZA(3) = 0 And XYZA(4) = 0 Then Continue Do
                 '追記

@@ -13,8 +13,8 @@ Partial Public Class FormSumitori
         ' Yv.
         Dim A(12) As Double, B(12) As Double, dt, i As Double
         Dim i1 As Integer, x2 As Integer, y2, ya As Double
-        Dim KpT As Pnt = New Pnt
-        Dim KpttT As Pnt = New Pnt
+        Dim p5 As Pnt = New Pnt
+        Dim p9 As Pnt = New Pnt
         Dim TL3 As Line
         Dim TL4 As Line, TL5 As Line
         Dim D1 As Double
@@ -84,20 +84,20 @@ Partial Public Class FormSumitori
 
             Dim TLb = New Line(Yoko2, -Tate2, A(10), B(10))
 
-            ' Only the KpT and KpttT results are used; the values left in x2, ya and y2 are never
+            ' Only the p5 and p9 results are used; the values left in x2, ya and y2 are never
             ' read.
-            TL3.Intsec(TL5, KpT, x2, ya, y2)
-            TL4.Intsec(TLb, KpttT, x2, ya, y2)
-            A(5) = KpT.X
-            B(5) = KpT.Y
+            TL3.Intsec(TL5, p5, x2, ya, y2)
+            TL4.Intsec(TLb, p9, x2, ya, y2)
+            A(5) = p5.X
+            B(5) = p5.Y
             A(6) = TL3.SP.X
             B(6) = TL3.SP.Y
             A(7) = TL4.SP.X
             B(7) = TL4.SP.Y
 
             '9
-            A(9) = KpttT.X
-            B(9) = KpttT.Y
+            A(9) = p9.X
+            B(9) = p9.Y
 
         ElseIf DataNo = 2 Then
             '1
@@ -139,16 +139,16 @@ Partial Public Class FormSumitori
             TL5 = New Line(Yoko2, Tate2, A(4), B(4))
             Dim TLb = New Line(Yoko2, Tate2, A(10), B(10))
 
-            TL3.Intsec(TL5, KpT, x2, ya, y2)
-            TL4.Intsec(TLb, KpttT, x2, ya, y2)
-            A(5) = KpT.X
-            B(5) = KpT.Y
+            TL3.Intsec(TL5, p5, x2, ya, y2)
+            TL4.Intsec(TLb, p9, x2, ya, y2)
+            A(5) = p5.X
+            B(5) = p5.Y
             A(6) = TL3.SP.X
             B(6) = TL3.SP.Y
             A(7) = TL4.SP.X
             B(7) = TL4.SP.Y
-            A(9) = KpttT.X
-            B(9) = KpttT.Y
+            A(9) = p9.X
+            B(9) = p9.Y
         ElseIf DataNo = 3 Then
             '1
             A(1) = -Yoko2 + D1
@@ -190,16 +190,16 @@ Partial Public Class FormSumitori
             Dim TLb = New Line(-Yoko2, Tate2, A(10), B(10))
 
 
-            TL3.Intsec(TL5, KpT, x2, ya, y2)
-            TL4.Intsec(TLb, KpttT, x2, ya, y2)
-            A(5) = KpT.X
-            B(5) = KpT.Y
+            TL3.Intsec(TL5, p5, x2, ya, y2)
+            TL4.Intsec(TLb, p9, x2, ya, y2)
+            A(5) = p5.X
+            B(5) = p5.Y
             A(6) = TL3.SP.X
             B(6) = TL3.SP.Y
             A(7) = TL4.SP.X
             B(7) = TL4.SP.Y
-            A(9) = KpttT.X
-            B(9) = KpttT.Y
+            A(9) = p9.X
+            B(9) = p9.Y
         ElseIf DataNo = 4 Then
             '1
             A(1) = -Yoko2 + D1
@@ -239,16 +239,16 @@ Partial Public Class FormSumitori
             TL4 = TLa.Para(2, CornerR)
             TL5 = New Line(-Yoko2, -Tate2, A(4), B(4))
             Dim TLb = New Line(-Yoko2, -Tate2, A(10), B(10))
-            TL3.Intsec(TL5, KpT, x2, ya, y2)
-            TL4.Intsec(TLb, KpttT, x2, ya, y2)
-            A(5) = KpT.X
-            B(5) = KpT.Y
+            TL3.Intsec(TL5, p5, x2, ya, y2)
+            TL4.Intsec(TLb, p9, x2, ya, y2)
+            A(5) = p5.X
+            B(5) = p5.Y
             A(6) = TL3.SP.X
             B(6) = TL3.SP.Y
             A(7) = TL4.SP.X
             B(7) = TL4.SP.Y
-            A(9) = KpttT.X
-            B(9) = KpttT.Y
+            A(9) = p9.X
+            B(9) = p9.Y
         End If
 
         ' dt is always 0 here. Every point passes through gorot2 before Xv and Yv are added in the
