@@ -21,7 +21,7 @@ Partial Public Class FormSumitori
         ReDim Yc(12)
         Dim CRoughRY As Double
         Dim PreRoughH, NokoshiX As Double
-        Dim CornerR2 As Double
+        Dim D1 As Double
         Dim i, n As Integer
         Dim Zoku As Double
         Dim Kaku As Double
@@ -35,10 +35,10 @@ Partial Public Class FormSumitori
         CRoughRY = (CommonModule.CornerR - CommonModule.Space) / _
             Root2
 
-        CornerR2 = CommonModule.CornerR * Root2
+        D1 = CommonModule.CornerR * Root2
 
         ' A larger PreToolR replaces the diagonal offset used for Xc(1).
-        If CommonModule.PreToolR > CornerR2 Then CornerR2 = CommonModule.PreToolR
+        If CommonModule.PreToolR > D1 Then D1 = CommonModule.PreToolR
 
         If DataType = 2 Then
             ' Tool-center distance from the wall: CutR plus the leftover stock, with Nokoshi2 for
@@ -56,8 +56,8 @@ Partial Public Class FormSumitori
         If DataNo = 1 Then
             ssw.WriteLine("(--- RIGHT DOWN -- CORNER TYPE 2 ---)")
 
-            Xc(1) = CommonModule.Yoko2 - CornerR2
-            Yc(1) = -CommonModule.Tate2 + CornerR2
+            Xc(1) = CommonModule.Yoko2 - D1
+            Yc(1) = -CommonModule.Tate2 + D1
             Xc(2) = Xc(1) - CommonModule.Extend
             ' With no approach radius the start point stays level with Xc(1), and the entry
             ' becomes a straight move.
@@ -71,7 +71,7 @@ Partial Public Class FormSumitori
             Xc(4) = Xc(2)
             Yc(4) = -CommonModule.Tate2 + NokoshiX
             Xc(10) = CommonModule.Yoko2 - NokoshiX
-            Yc(10) = -CommonModule.Tate2 + CornerR2 + CommonModule.Extend
+            Yc(10) = -CommonModule.Tate2 + D1 + CommonModule.Extend
             If Apr2 = 0 Then
                 Xc(12) = Xc(1)
             Else
@@ -113,8 +113,8 @@ Partial Public Class FormSumitori
             ssw.WriteLine("(--- RIGHT UP -- CORNER TYPE 2 ---)")
 
 
-            Xc(1) = CommonModule.Yoko2 - CornerR2
-            Yc(1) = CommonModule.Tate2 - CornerR2
+            Xc(1) = CommonModule.Yoko2 - D1
+            Yc(1) = CommonModule.Tate2 - D1
             If Apr2 = 0 Then
                 Xc(2) = Xc(1)
             Else
@@ -127,7 +127,7 @@ Partial Public Class FormSumitori
             Xc(4) = CommonModule.Yoko2 - NokoshiX
             Yc(4) = Yc(2)
 
-            Xc(10) = CommonModule.Yoko2 - CornerR2 - CommonModule.Extend
+            Xc(10) = CommonModule.Yoko2 - D1 - CommonModule.Extend
             Yc(10) = CommonModule.Tate2 - NokoshiX
 
             Xc(12) = Xc(10)
@@ -166,8 +166,8 @@ Partial Public Class FormSumitori
         ElseIf DataNo = 3 Then
             ssw.WriteLine("(--- LEFT UP -- CORNER TYPE 2 ---)")
 
-            Xc(1) = -CommonModule.Yoko2 + CornerR2
-            Yc(1) = CommonModule.Tate2 - CornerR2
+            Xc(1) = -CommonModule.Yoko2 + D1
+            Yc(1) = CommonModule.Tate2 - D1
             Xc(2) = Xc(1) + CommonModule.Extend
             If Apr2 = 0 Then
                 Yc(2) = Yc(1)
@@ -180,7 +180,7 @@ Partial Public Class FormSumitori
             Yc(4) = CommonModule.Tate2 - NokoshiX
 
             Xc(10) = -CommonModule.Yoko2 + NokoshiX
-            Yc(10) = CommonModule.Tate2 - CornerR2 - CommonModule.Extend
+            Yc(10) = CommonModule.Tate2 - D1 - CommonModule.Extend
             If Apr2 = 0 Then
                 Xc(12) = Xc(1)
             Else
@@ -219,8 +219,8 @@ Partial Public Class FormSumitori
 
             ssw.WriteLine("(--- LEFT DOWN -- CORNER TYPE 2 ---)")
 
-            Xc(1) = -CommonModule.Yoko2 + CornerR2
-            Yc(1) = -CommonModule.Tate2 + CornerR2
+            Xc(1) = -CommonModule.Yoko2 + D1
+            Yc(1) = -CommonModule.Tate2 + D1
             If Apr2 = 0 Then
                 Xc(2) = Xc(1)
             Else
@@ -233,7 +233,7 @@ Partial Public Class FormSumitori
             Xc(4) = -CommonModule.Yoko2 + NokoshiX
             Yc(4) = Yc(2)
 
-            Xc(10) = -CommonModule.Yoko2 + CornerR2 + CommonModule.Extend
+            Xc(10) = -CommonModule.Yoko2 + D1 + CommonModule.Extend
             Yc(10) = -CommonModule.Tate2 + NokoshiX
 
             Xc(12) = Xc(10)
