@@ -26,7 +26,8 @@ Public Class CalculatorTests
             f.Show()
             For Each c In {({"91", "10", "0"}, "角度は０度から９０度の間の数値を入れて下さい。"),
                            ({"30", "-1", "0"}, "マイナスの値が入っています。"),
-                           ({"30", "10", ""}, "空白のデータがあります。空白部分を入力してください。")}
+                           ({"30", "10", ""}, "空白のデータがあります。空白部分を入力してください。"),
+                           ({"30", "  ", "0"}, "空白のデータがあります。空白部分を入力してください。")}
                 f.txtAngle.Text = c.Item1(0)
                 f.txtY.Text = c.Item1(1)
                 f.txtXP.Text = c.Item1(2)
@@ -34,7 +35,7 @@ Public Class CalculatorTests
                 Assert.Equal(c.Item2, d.Messages.Last())
                 Assert.Equal("", f.txtV1x.Text)
             Next
-            Assert.Equal(3, d.Messages.Count)
+            Assert.Equal(4, d.Messages.Count)
         End Using
     End Sub
 
@@ -70,6 +71,12 @@ Public Class CalculatorTests
             f.txtAngle.Text = "0"
             f.btnCalc.PerformClick()
             Assert.Equal({"コーナーは１ヶ所だけ入力してください。"}, d.Messages)
+            Assert.Equal("", f.txtVx.Text)
+            ' One corner, but a letter in the angle.
+            f.txtBx3.Text = "" : f.txtBy3.Text = ""
+            f.txtAngle.Text = "9o"
+            f.btnCalc.PerformClick()
+            Assert.Equal("数値を入力してください。", d.Messages.Last())
             Assert.Equal("", f.txtVx.Text)
         End Using
     End Sub

@@ -95,6 +95,9 @@ Public Class FormKeyTests
             Assert.Equal({"2 件読み込みました。", "データは 2 行です。"}, d.Messages)
             Dim rows = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value))).ToArray()
             Assert.Equal({"20 20 0 45", "0   ", "-10.5 20 -1 45", "   "}, rows)
+            ' Read again onto those three rows: only the file's two lines are counted.
+            f.btnRead.PerformClick()
+            Assert.Equal("2 件読み込みました。", d.Messages.Last())
         End Using
         Directory.Delete(dir, True)
     End Sub

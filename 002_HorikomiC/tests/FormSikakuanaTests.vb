@@ -152,6 +152,9 @@ Public Class FormSikakuanaTests
             f.btnInputZ.PerformClick()
             Assert.Equal(-3.0, CDbl(f.DataGridView1(2, 0).Value))
             Assert.Equal({"2 件読み込みました。", "データは 1 行です。"}, d.Messages)
+            ' Read again onto those three rows: only the file's two lines are counted.
+            f.btnRead.PerformClick()
+            Assert.Equal("2 件読み込みました。", d.Messages.Last())
         End Using
         Directory.Delete(dir, True)
     End Sub

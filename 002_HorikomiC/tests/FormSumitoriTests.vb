@@ -39,7 +39,7 @@ Public Class FormSumitoriTests
     <Fact>
     Public Sub StartWritesTheCornerArcInRoughingFinishAndCheck()
         Dim dir As String = Nothing
-        Started(dir).Close()
+        Dim f As FormSumitori = Started(dir)
         ' Corner (30, 5) of the pocket, turned 90 degrees about the row (10, 20), tool R 3: along x = 22
         ' to y = 35, arc of R 5 - 3 about (20, 35), along y = 37.
         Dim arc As String = String.Join(Environment.NewLine, "G01X22.000Y35.000", "G03X20.000Y37.000I-2.000J0.000", "G01X18.000Y37.000")
@@ -51,6 +51,14 @@ Public Class FormSumitoriTests
         Dim check() As String = File.ReadAllLines(dir & "\C.nc")
         Assert.Contains("M01|M03|G01X22.000Y33.000|", String.Join("|", check))
         Assert.DoesNotContain(check, Function(l) l.StartsWith("G01") And (l.Contains("I") Or l.Contains("J")))
+        ' With the list emptied the one position is X0 Y0 Z0, not the row of the run before.
+        f.btnClear.PerformClick()
+        Using d As New Dialogs
+            f.btnExe.PerformClick()
+            Assert.Equal("切削データがありません。Ｘ０Ｙ０Ｚ０で作成します。", d.Messages.First())
+        End Using
+        Assert.Equal({0.0, 0.0, 0.0, 0.0}, {CommonModule.Xvv(1), CommonModule.Yvv(1), CommonModule.Zvv(1), CommonModule.Avv(1)})
+        f.Close()
         Directory.Delete(dir, True)
     End Sub
 

@@ -26,6 +26,16 @@ Public Class MenuTests
         Assert.Equal(55, CommonModule.StdHi)
         Assert.Equal(0.25, DispModule.G01Hosei)
         Assert.Equal(GetType(MenuTests).Assembly.Location, CommonModule.UseEditor)
+        ' A bad number stores nothing, not even the fields before it.
+        f = New FormSet
+        f.Show()
+        Using d As New Dialogs
+            f.txtFastX.Text = "6000" : f.txtStdHi.Text = "5x"
+            f.btnEnd.PerformClick()
+            Assert.Equal({"数値を正しく入力してください。"}, d.Messages)
+        End Using
+        Assert.Equal(8000, DispModule.FastX)
+        f.Close()
     End Sub
 
     <Fact>
@@ -43,6 +53,9 @@ Public Class MenuTests
             f.btnYes.PerformClick()
             Assert.Contains("Interface information ", File.ReadAllLines(d.FileName))
             Assert.Equal(2, d.Messages.Where(Function(m) m = "ファイルを作成しました。").Count())
+            d.FileName = Path.Combine(dir, "none", "pc.txt")
+            f.btnYes.PerformClick()
+            Assert.StartsWith("ＰＣ情報が書き込めません。", d.Messages.Last())
 
             Assert.False(f.btnDel.Enabled)
             f.TxtKey.Text = "#DEL"
@@ -75,6 +88,47 @@ Public Class MenuTests
         f.Close()
         Assert.Equal({"ed", "9000", "6000", "3000", "0.5", "0.25", "50", "80"}, File.ReadAllLines(Application.StartupPath & "\Parameter.ini"))
         CommonModule.English = False
+    End Sub
+
+    ' Another thread holds the mutex as a running copy would: the new menu says so and closes
+    ' without writing Parameter.ini.
+    <Fact>
+    Public Sub SecondCopySaysSoAndLeavesTheSettings()
+        Dim ini As String = Application.StartupPath & "\Parameter.ini"
+        File.WriteAllLines(ini, {"ed", "7000", "6000", "3000", "0.5", "0.25", "50", "80"})
+        CommonModule.English = False
+        CommonModule.Curdr = Application.StartupPath : DispModule.FastX = 9000
+        ' The menus opened before on this thread still own the mutex (FormMain never releases it).
+        Using m As New Threading.Mutex(False, "Horikomi2")
+            Try
+                Do : m.ReleaseMutex() : Loop
+            Catch ex As ApplicationException
+            End Try
+        End Using
+        Dim held As New Threading.ManualResetEvent(False), done As New Threading.ManualResetEvent(False)
+        Dim other As New Threading.Thread(Sub()
+                                              Using m As New Threading.Mutex(False, "Horikomi2")
+                                                  Try
+                                                      If Not m.WaitOne(5000) Then Return
+                                                  Catch ex As Threading.AbandonedMutexException   ' its owner ended: ours now
+                                                  End Try
+                                                  held.Set()
+                                                  done.WaitOne(30000)
+                                                  m.ReleaseMutex()
+                                              End Using
+                                          End Sub) With {.IsBackground = True}
+        other.Start()
+        Try
+            Assert.True(held.WaitOne(10000), "the mutex is held elsewhere")
+            Using d As New Dialogs, f As New FormMain
+                f.Show()
+                Assert.Equal({"すでにアプリケーションが起動しています。"}, d.Messages)
+            End Using
+        Finally
+            done.Set()
+            other.Join(10000)
+        End Try
+        Assert.Equal({"ed", "7000", "6000", "3000", "0.5", "0.25", "50", "80"}, File.ReadAllLines(ini))
     End Sub
 
     <Fact>
