@@ -42,7 +42,7 @@ Public Class FormKey2Tests
             Assert.Equal({"空白のデータがあります。水色以外の空白部分を入力してください。"}, d.Messages)
             Assert.False(File.Exists(dir & "\R.nc"))
         End Using
-        Started(dir).Close()
+        Dim g As HorikomiC.FormKey2 = Started(dir)
         ' Turned 90°: the straight run is along Y; the start of the lap (-10, 5) becomes (-5, -10).
         Assert.Contains(String.Join(Environment.NewLine, "G01X15.000Y10.000", "(--- Z -2.000 ---)", "G01X15.000Y0.000Z-2.000",
                                     "G03X25.000Y0.000I5.000J0.000", "G01X25.000Y20.000", "G03X15.000Y20.000I-5.000J0.000"),
@@ -50,6 +50,14 @@ Public Class FormKey2Tests
         Assert.Contains("(-- LAST --)", File.ReadAllText(dir & "\R.nc"))
         Assert.Contains("G00Z0.000" & Environment.NewLine & "G01Z-4.000", File.ReadAllText(dir & "\F.nc"))
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' Rough depth 1, below the pitch 2: one lap at Z-1.
+        g.DataGridView1(6, 0).Value = 1.0
+        Using d As New Dialogs
+            g.btnExe.PerformClick()
+            Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, d.Messages)
+        End Using
+        g.Close()
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X15.000Y0.000Z-1.000", File.ReadAllText(dir & "\R.nc"))
         Directory.Delete(dir, True)
     End Sub
 

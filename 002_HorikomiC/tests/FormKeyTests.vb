@@ -32,7 +32,7 @@ Public Class FormKeyTests
     <Fact>
     Public Sub StartWritesTheTurnedKeywayPrograms()
         Dim dir As String = Nothing
-        Open(dir).Close()
+        Dim f As FormKey = Open(dir)
         ' Tool centre unturned: (0, 5) to (-10, 5), arc to (-10, -5), along to (10, -5). Turned 90°
         ' about X20 Y20 the keyway runs along Y: (15, 20), (15, 10), (25, 10), (25, 30).
         Dim rough As String = File.ReadAllText(dir & "\R.nc")
@@ -41,6 +41,14 @@ Public Class FormKeyTests
         Assert.Contains("G01X25.000Y30.000" & Environment.NewLine & "G03X15.000Y30.000", rough)
         Assert.Contains("(-- 1 TIMES --)" & Environment.NewLine & "G01X15.000Y10.000", File.ReadAllText(dir & "\F.nc"))
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' Rough depth 1, below the pitch 2: one lap at Z-1.
+        f.txtRH.Text = "1"
+        Using d As New Dialogs
+            f.btnExe.PerformClick()
+            Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, d.Messages)
+        End Using
+        f.Close()
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X15.000Y10.000Z-1.000", File.ReadAllText(dir & "\R.nc"))
         Directory.Delete(dir, True)
     End Sub
 

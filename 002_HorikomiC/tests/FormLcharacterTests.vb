@@ -58,6 +58,13 @@ Public Class FormLcharacterTests
         Assert.Contains("(-- INNER --)", rough)
         Assert.Contains("(-- 1 TIMES --)", File.ReadAllText(dir & "\L_F.nc"))
         Assert.Contains("M01", File.ReadAllText(dir & "\L_C.nc"))
+        ' Rough depth 1, below the pitch 2: one pass at Z-1.
+        Using f As HorikomiC.FormLcharacter = Open(dir), d As New Dialogs
+            f.txtRH.Text = "1"
+            Start(f)
+            Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, d.Messages)
+        End Using
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01Z-1.000", File.ReadAllText(dir & "\L_R.nc"))
         For Each n As String In {"L_R.nc", "L_F.nc", "L_C.nc"}
             File.Delete(dir & "\" & n)
         Next

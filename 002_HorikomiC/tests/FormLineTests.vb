@@ -21,9 +21,11 @@ Public Class FormLineTests
         Return f
     End Function
 
-    ' START, with Dialog4kaku2 (the length 20 is over 0.9 tool) answered OK: the whole width in strips.
-    Private Shared Function Started(dir As String) As HorikomiC.FormLine
+    ' START, with Dialog4kaku2 (the length 20 is over 0.9 tool) answered OK: the whole width in strips;
+    ' the rough depth is roughH when given.
+    Private Shared Function Started(dir As String, Optional roughH As String = Nothing) As HorikomiC.FormLine
         Dim f As HorikomiC.FormLine = Open(dir)
+        If roughH IsNot Nothing Then f.txtRH.Text = roughH
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim dlg = Application.OpenForms.OfType(Of HorikomiC.Dialog4kaku2)().FirstOrDefault(Function(x) x.Visible)
@@ -58,6 +60,10 @@ Public Class FormLineTests
                                     "G01X10.000Y30.000", "G01X10.000Y35.000"), File.ReadAllText(dir & "\R.nc"))
         Assert.Contains("G01Z-4.000" & Environment.NewLine & "(-- 1 TIMES --)", File.ReadAllText(dir & "\F.nc"))
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' Rough depth 1, below the pitch 2: one pass at Z-1 (the programs deleted first: no overwrite question).
+        Array.ForEach(Directory.GetFiles(dir, "*.nc"), AddressOf File.Delete)
+        Started(dir, "1").Close()
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01Z-1.000", File.ReadAllText(dir & "\R.nc"))
         Directory.Delete(dir, True)
     End Sub
 

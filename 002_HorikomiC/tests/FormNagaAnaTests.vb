@@ -32,7 +32,7 @@ Public Class FormNagaAnaTests
     <Fact>
     Public Sub StartWritesRoughingFinishAndCheckPrograms()
         Dim dir As String = Nothing
-        Open(dir).Close()
+        Dim f As FormNagaAna = Open(dir)
         ' Tool centre: half length 9.5 - 5 = 4.5, straight to ±(29.5 - 5 - 4.5) = ±20; approach
         ' R 6 - 5 = 1 from (0.707, 4.207).
         Dim rough As String = File.ReadAllText(dir & "\R.nc")
@@ -42,6 +42,14 @@ Public Class FormNagaAnaTests
         Assert.Contains("(--- Z -4.000 ---)", rough)
         Assert.Contains("G01X80.000Y55.000", File.ReadAllText(dir & "\F.nc"))
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' Rough depth 1, below the pitch 2: one pass at Z-1.
+        f.txtRH.Text = "1"
+        Using d As New Dialogs
+            f.btnExe.PerformClick()
+            Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, d.Messages)
+        End Using
+        f.Close()
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X80.000Y54.500Z-1.000", File.ReadAllText(dir & "\R.nc"))
         Directory.Delete(dir, True)
     End Sub
 

@@ -63,6 +63,13 @@ Public Class FormOpenSikakuTests
         Dim s As String = String.Join("|", File.ReadAllLines(dir & "\F.nc"))
         Assert.Contains("G01X40.000Y35.000|G01X16.000Y35.000|G03X15.000Y34.000I0.000J-1.000", s)
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' Rough depth 1, below the pitch 2: one pass at Z-1.
+        f.txtRH.Text = "1"
+        Using d As New Dialogs
+            Start(f)
+            Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, d.Messages)
+        End Using
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X40.000Y34.800Z-1.000", File.ReadAllText(dir & "\R.nc"))
         f.Dispose()
     End Sub
 

@@ -85,6 +85,12 @@ Public Class FormSikakuana2Tests
         Assert.Contains(String.Join(Environment.NewLine, "G01X102.121Y58.921", "G03X100.000Y59.800I-2.121J-2.121",
                                     "(-- 1 TIMES --)", "G01X88.000Y59.800"), File.ReadAllText(dir & "\F.nc"))
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' No deep cycle, rough depth 1, below the pitch 2: one pass at Z-1.
+        f = OpenFilled(dir)
+        f.DataGridView1(7, 0).Value = 1
+        Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, Click(f.btnExe))
+        f.Close()
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X88.000Y59.500Z-1.000", File.ReadAllText(dir & "\R.nc"))
         Directory.Delete(dir, True)
     End Sub
 

@@ -61,6 +61,12 @@ Public Class FormSikakuanaTests
         Assert.Contains(String.Join(Environment.NewLine, "G01Z-5.000", "G01X12.121Y34.121"), finish)
         Assert.Contains("(-- INNER --)", finish)
         Assert.Contains("M01", File.ReadAllText(dir & "\C.nc"))
+        ' Rough depth 1, below the pitch 2: one pass at Z-1.
+        Using f As FormSikakuana = OpenFilled(dir)
+            f.txtRH.Text = "1"
+            Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, Start(f))
+        End Using
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X-12.000Y34.500Z-1.000", File.ReadAllText(dir & "\R.nc"))
         Directory.Delete(dir, True)
     End Sub
 

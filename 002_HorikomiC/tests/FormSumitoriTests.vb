@@ -51,6 +51,16 @@ Public Class FormSumitoriTests
         Dim check() As String = File.ReadAllLines(dir & "\C.nc")
         Assert.Contains("M01|M03|G01X22.000Y33.000|", String.Join("|", check))
         Assert.DoesNotContain(check, Function(l) l.StartsWith("G01") And (l.Contains("I") Or l.Contains("J")))
+        ' Rough depth 1, below the pitch 2: each corner type cuts one pass at Z-1.
+        f.txtRH.Text = "1"
+        For Each t As String In {"Type1", "Type2", "Type3", "Type4"}
+            f.CmboxRD.Text = t
+            Using d As New Dialogs
+                f.btnExe.PerformClick()
+                Assert.Equal({"データは 1 行です。", "ファイル名が既に存在します。上書きしますか？", "完了！"}, d.Messages)
+            End Using
+            Assert.True(File.ReadAllText(dir & "\R.nc").Contains("(--- Z -1.000 ---)"), t)
+        Next
         ' With the list emptied the one position is X0 Y0 Z0, not the row of the run before.
         f.btnClear.PerformClick()
         Using d As New Dialogs

@@ -60,6 +60,15 @@ Public Class FormUmizoTests
         Assert.Contains("(-- INNER --)", rough)
         Assert.Contains("G01X55.000Y29.800", File.ReadAllText(Path.Combine(dir, "F.nc")))
         Assert.Contains("M01", File.ReadAllText(Path.Combine(dir, "C.nc")))
+        ' Rough depth 1, below the pitch 2: one pass at Z-1.
+        f = OpenFilled(dir)
+        f.txtRH.Text = "1"
+        Using d As New Dialogs
+            Start(f)
+            Assert.Contains("完了！", d.Messages)
+        End Using
+        f.Close()
+        Assert.Contains("(--- Z -1.000 ---)" & Environment.NewLine & "G01X55.000Y29.500Z-1.000", File.ReadAllText(Path.Combine(dir, "R.nc")))
         Directory.Delete(dir, True)
     End Sub
 
