@@ -19,7 +19,7 @@ Partial Public Class FormOpenSikaku
     '     Ｚ貼り付け図形の描画
     '----------------------------------------------------------------------------------
     Private Sub ZukeiPlot(flag As Integer)
-        Dim Zpls As Double
+        Dim Zlow As Double
         '       ----------------------
         Ssw = New StreamWriter(Curdr + "\File9")
         Try
@@ -38,11 +38,11 @@ Partial Public Class FormOpenSikaku
 
             '       ----------------------
             If flag = 1 Then
-                ' Zpls is the lower outline level. Example: Zv = 10 with RoughH = 2 gives 8. Flag
+                ' Zlow is the lower outline level. Example: Zv = 10 with RoughH = 2 gives 8. Flag
                 ' 1 takes the roughing height and any other value takes the finishing height.
-                Zpls = Zv - RoughH
+                Zlow = Zv - RoughH
             Else
-                Zpls = Zv - FinishH
+                Zlow = Zv - FinishH
             End If
             Ssw.WriteLine("1014")
             Ssw.WriteLine(Xv & " " & Yv & " " & Zv & " " & 5 & " 1.0")
@@ -75,29 +75,29 @@ Partial Public Class FormOpenSikaku
                         Xv + xy5(1) & " " & Yv + xy5(2) & " " & Zv & " " & _
                         Xv + xy6(1) & " " & Yv + xy6(2) & " " & Zv)
             '       ----------------------
-            Area1.pnt(Xv + cnt1(1) - CutterD, Yv + cnt1(2) + CutterD, Zpls)
-            Area1.pnt(Xv + cnt2(1) - CutterD, Yv + cnt2(2) - CutterD, Zpls)
-            Area1.pnt(Xv + xy2(1) + CutR, Yv + xy2(2) + CutR, Zpls)
-            Area1.pnt(Xv + xy7(1) + CutR, Yv + xy7(2) - CutR, Zpls)
+            Area1.pnt(Xv + cnt1(1) - CutterD, Yv + cnt1(2) + CutterD, Zlow)
+            Area1.pnt(Xv + cnt2(1) - CutterD, Yv + cnt2(2) - CutterD, Zlow)
+            Area1.pnt(Xv + xy2(1) + CutR, Yv + xy2(2) + CutR, Zlow)
+            Area1.pnt(Xv + xy7(1) + CutR, Yv + xy7(2) - CutR, Zlow)
             '       ----------------------
             Ssw.WriteLine("1011")
-            Ssw.WriteLine(Xv + xy2(1) & " " & Yv + xy2(2) & " " & Zpls & " " & _
-                        Xv + xy3(1) & " " & Yv + xy3(2) & " " & Zpls)
+            Ssw.WriteLine(Xv + xy2(1) & " " & Yv + xy2(2) & " " & Zlow & " " & _
+                        Xv + xy3(1) & " " & Yv + xy3(2) & " " & Zlow)
             Ssw.WriteLine("1011")
-            Ssw.WriteLine(Xv + xy4(1) & " " & Yv + xy4(2) & " " & Zpls & " " & _
-                        Xv + xy5(1) & " " & Yv + xy5(2) & " " & Zpls)
+            Ssw.WriteLine(Xv + xy4(1) & " " & Yv + xy4(2) & " " & Zlow & " " & _
+                        Xv + xy5(1) & " " & Yv + xy5(2) & " " & Zlow)
             Ssw.WriteLine("1011")
-            Ssw.WriteLine(Xv + xy6(1) & " " & Yv + xy6(2) & " " & Zpls & " " & _
-                        Xv + xy7(1) & " " & Yv + xy7(2) & " " & Zpls)
+            Ssw.WriteLine(Xv + xy6(1) & " " & Yv + xy6(2) & " " & Zlow & " " & _
+                        Xv + xy7(1) & " " & Yv + xy7(2) & " " & Zlow)
             '       ----------------------
             Ssw.WriteLine("-9988")
             Ssw.WriteLine(Xv + cnt1(1) & " " & Yv + cnt1(2) & " " & CornerR & " " & 3 & " " & _
-                        Xv + xy3(1) & " " & Yv + xy3(2) & " " & Zpls & " " & _
-                        Xv + xy4(1) & " " & Yv + xy4(2) & " " & Zpls)
+                        Xv + xy3(1) & " " & Yv + xy3(2) & " " & Zlow & " " & _
+                        Xv + xy4(1) & " " & Yv + xy4(2) & " " & Zlow)
             Ssw.WriteLine("-9988")
             Ssw.WriteLine(Xv + cnt2(1) & " " & Yv + cnt2(2) & " " & CornerR & " " & 3 & " " & _
-                        Xv + xy5(1) & " " & Yv + xy5(2) & " " & Zpls & " " & _
-                        Xv + xy6(1) & " " & Yv + xy6(2) & " " & Zpls)
+                        Xv + xy5(1) & " " & Yv + xy5(2) & " " & Zlow & " " & _
+                        Xv + xy6(1) & " " & Yv + xy6(2) & " " & Zlow)
         Next i
         '       ----------------------
         Ssw.WriteLine("-9999")

@@ -20,21 +20,21 @@ Partial Public Class FormSumitori
         Dim Ty(10) As Double
         Dim IX As Double
         Dim i As Integer, k As Double, cu As Double
-        Dim Hikisuu As Double               '引数
+        Dim NokoshiX As Double
 
-        ' Hikisuu is how far the cutting path sits from each wall, for example Ty(4) = -Tate2 +
-        ' Hikisuu. Finishing uses Nokoshi2 instead of Nokoshi.
+        ' NokoshiX is how far the cutting path sits from each wall, for example Ty(4) = -Tate2 +
+        ' NokoshiX. Finishing uses Nokoshi2 instead of Nokoshi.
         If DataType = 2 Then                                            '細工用
-            Hikisuu = CutR + Nokoshi2
+            NokoshiX = CutR + Nokoshi2
         Else                                                            '通常
-            Hikisuu = CutR + Nokoshi
+            NokoshiX = CutR + Nokoshi
         End If
 
         ' Point 3 is offset from point 2 by Vij in both axes. The lead-in arc about point 2 only
-        ' closes if Vij times Root2 equals Apr2 - Hikisuu, the distance from point 2 to point 4.
-        Vij = (Apr2 - Hikisuu) / Root2
+        ' closes if Vij times Root2 equals Apr2 - NokoshiX, the distance from point 2 to point 4.
+        Vij = (Apr2 - NokoshiX) / Root2
 
-        ' Example for the right-down corner: Yoko2=50, Tate2=30, PreToolR=5, Extend=2, Hikisuu=3.5
+        ' Example for the right-down corner: Yoko2=50, Tate2=30, PreToolR=5, Extend=2, NokoshiX=3.5
         ' and CornerR=6 give Tx(2)=43, Ty(4)=-26.5, Tx(5)=44, Tx(6)=46.5, Ty(6)=-24 and Ty(8)=-23.
         If DataNo = 1 Then  ' --- 右下 ---------------------------------------------
             ssw.WriteLine("(--- RIGHT DOWN -- CORNER TYPE 1 ---)")
@@ -52,13 +52,13 @@ Partial Public Class FormSumitori
             Tx(3) = Tx(2) - Vij
             Ty(3) = Ty(2) - Vij
             Tx(4) = Tx(2)
-            Ty(4) = -Tate2 + Hikisuu
+            Ty(4) = -Tate2 + NokoshiX
             Tx(5) = Yoko2 - CornerR
             Ty(5) = Ty(4)
-            Tx(6) = Yoko2 - Hikisuu
+            Tx(6) = Yoko2 - NokoshiX
             Ty(6) = -Tate2 + CornerR
             ' Point 7 is the centre of the corner arc from 5 to 6. Its radius is CornerR -
-            ' Hikisuu, 2.5 in the example.
+            ' NokoshiX, 2.5 in the example.
             Tx(7) = Tx(5)
             Ty(7) = Ty(6)
             Tx(8) = Tx(6)
@@ -85,12 +85,12 @@ Partial Public Class FormSumitori
             Ty(2) = Ty(1) - Extend
             Tx(3) = Tx(2) + Vij
             Ty(3) = Ty(2) - Vij
-            Tx(4) = Yoko2 - Hikisuu
+            Tx(4) = Yoko2 - NokoshiX
             Ty(4) = Ty(2)
             Tx(5) = Tx(4)
             Ty(5) = Tate2 - CornerR
             Tx(6) = Yoko2 - CornerR
-            Ty(6) = Tate2 - Hikisuu
+            Ty(6) = Tate2 - NokoshiX
             Tx(7) = Tx(6)
             Ty(7) = Ty(5)
             Tx(8) = Yoko2 - PreToolR - Extend
@@ -117,10 +117,10 @@ Partial Public Class FormSumitori
             Tx(3) = Tx(2) + Vij
             Ty(3) = Ty(2) + Vij
             Tx(4) = Tx(2)
-            Ty(4) = Tate2 - Hikisuu
+            Ty(4) = Tate2 - NokoshiX
             Tx(5) = -Yoko2 + CornerR
             Ty(5) = Ty(4)
-            Tx(6) = -Yoko2 + Hikisuu
+            Tx(6) = -Yoko2 + NokoshiX
             Ty(6) = Tate2 - CornerR
             Tx(7) = Tx(5)
             Ty(7) = Ty(6)
@@ -146,12 +146,12 @@ Partial Public Class FormSumitori
             Ty(2) = Ty(1) + Extend
             Tx(3) = Tx(2) - Vij
             Ty(3) = Ty(2) + Vij
-            Tx(4) = -Yoko2 + Hikisuu
+            Tx(4) = -Yoko2 + NokoshiX
             Ty(4) = Ty(2)
             Tx(5) = Tx(4)
             Ty(5) = -Tate2 + CornerR
             Tx(6) = -Yoko2 + CornerR
-            Ty(6) = -Tate2 + Hikisuu
+            Ty(6) = -Tate2 + NokoshiX
             Tx(7) = Tx(6)
             Ty(7) = Ty(5)
             Tx(8) = -Yoko2 + PreToolR + Extend
@@ -206,9 +206,9 @@ Partial Public Class FormSumitori
                                    "I" & Format(Tx(2) - Tx(3), "0.000") & "J" & Format(Ty(2) - Ty(3), "0.000"))
                 End If
                 ssw.WriteLine("G01X" & Format(Xv + Tx(5), "0.000") & "Y" & Format(Yv + Ty(5), "0.000"))
-                ' When Hikisuu is not below CornerR, the corner arc has no positive radius and is
+                ' When NokoshiX is not below CornerR, the corner arc has no positive radius and is
                 ' skipped, so the path goes straight from 5 to 8.
-                If Hikisuu < CornerR Then
+                If NokoshiX < CornerR Then
                     ssw.WriteLine("G03X" & Format(Xv + Tx(6), "0.000") & "Y" & Format(Yv + Ty(6), "0.000") & _
                              "I" & Format(Tx(7) - Tx(5), "0.000") & "J" & Format(Ty(7) - Ty(5), "0.000"))
                 End If
@@ -265,7 +265,7 @@ Partial Public Class FormSumitori
                                   "I" & Format(Tx(2) - Tx(3), "0.000") & "J" & Format(Ty(2) - Ty(3), "0.000"))
                 End If
                 ssw.WriteLine("G01X" & Format(Xv + Tx(5), "0.000") & "Y" & Format(Yv + Ty(5), "0.000"))
-                If Hikisuu < CornerR Then
+                If NokoshiX < CornerR Then
                     ssw.WriteLine("G03X" & Format(Xv + Tx(6), "0.000") & "Y" & Format(Yv + Ty(6), "0.000") & _
                              "I" & Format(Tx(7) - Tx(5), "0.000") & "J" & Format(Ty(7) - Ty(5), "0.000"))
                 End If
@@ -307,7 +307,7 @@ Partial Public Class FormSumitori
             End If
 
             ssw.WriteLine("G01X" & Format(Xv + Tx(5), "0.000") & "Y" & Format(Yv + Ty(5), "0.000"))
-            If Hikisuu < CornerR Then
+            If NokoshiX < CornerR Then
                 ssw.WriteLine("G03X" & Format(Xv + Tx(6), "0.000") & "Y" & Format(Yv + Ty(6), "0.000") & _
                          "I" & Format(Tx(7) - Tx(5), "0.000") & "J" & Format(Ty(7) - Ty(5), "0.000"))
             End If

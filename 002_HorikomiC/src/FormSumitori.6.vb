@@ -14,7 +14,7 @@ Partial Public Class FormSumitori
 
         Dim PosX(11), PosY(11) As Double
         Dim Rad1, Z1, Z2, Z3, R1, R2 As Double
-        Dim Z0, Z4 As Integer
+        Dim i, k As Integer
 
         ' Point 1 is inset by the larger of twice CornerR and PreToolR. It is never written, only
         ' used to place the entry and exit points.
@@ -124,8 +124,8 @@ Partial Public Class FormSumitori
         End If
 
         Rad1 = 0
-        For Z0 = 1 To 11
-            gorot2(PosX(Z0), PosY(Z0), Rad1)
+        For i = 1 To 11
+            gorot2(PosX(i), PosY(i), Rad1)
         Next
 
         If DataType = 1 Then
@@ -215,8 +215,8 @@ Partial Public Class FormSumitori
             ssw.WriteLine("G01Z" & Format(Z3, "0.000"))
             ' Every finishing pass runs at the same depth, so no Z appears in these moves. If
             ' Kaisu is below 1, the tool still plunges to Z3 and retracts without cutting.
-            For Z4 = 1 To Kaisu
-                ssw.WriteLine("( " & Format(Z4, "0") & " TIMES )")
+            For k = 1 To Kaisu
+                ssw.WriteLine("( " & Format(k, "0") & " TIMES )")
                 If Apr2 > 0 Then
                     ssw.WriteLine("G01X" & Format(Xv + PosX(3), "0.000") & "Y" & Format(Yv + PosY(3), "0.000"))
                     ssw.WriteLine("G03X" & Format(Xv + PosX(4), "0.000") & "Y" & Format(Yv + PosY(4), "0.000") & _
@@ -244,7 +244,7 @@ Partial Public Class FormSumitori
                                   "I" & Format(PosX(11) - PosX(9), "0.000") & "J" & Format(PosY(11) - PosY(9), "0.000"))
                 End If
                 ssw.WriteLine("G01X" & Format(Xv + PosX(11), "0.000") & "Y" & Format(Yv + PosY(11), "0.000"))
-                If Z4 < Kaisu Then
+                If k < Kaisu Then
                     ssw.WriteLine("G01X" & Format(Xv + PosX(2), "0.000") & "Y" & Format(Yv + PosY(2), "0.000"))
                 End If
             Next

@@ -23,24 +23,24 @@ Partial Public Class FormSumitori
         Dim Xs(11), Ys(11) As Double
 
         '---座標補正---'
-        Dim Angle, PreRoughH, ZAdd, ZH, TR As Double
+        Dim Angle, PreRoughH, ZAdd, NokoshiX, TR As Double
         ' Point 1 sits TR in from both pocket walls, and TR is 2 * CornerR unless PreToolR is
         ' larger. For example, CornerR 3 and PreToolR 8 give TR 8.
         TR = 2 * CornerR
         If PreToolR > TR Then TR = PreToolR
         If DataType = 2 Then
             ' 中仕上の場合２
-            ZH = CutR + Nokoshi2
+            NokoshiX = CutR + Nokoshi2
         Else
-            ' ZH is how far the cutting moves stay from each wall: CutR plus the stock left,
+            ' NokoshiX is how far the cutting moves stay from each wall: CutR plus the stock left,
             ' Nokoshi2 for semi-finishing and Nokoshi otherwise. For example, CutR 2 and Nokoshi
-            ' 0.1 give ZH 2.1.
-            ZH = CutR + Nokoshi
+            ' 0.1 give NokoshiX 2.1.
+            NokoshiX = CutR + Nokoshi
         End If
         ' Point 3 is offset by Vij on both axes from point 2, which is the center of the approach
-        ' arc. That arc ends at point 4, which is Apr2 - ZH from the center, so both ends share
+        ' arc. That arc ends at point 4, which is Apr2 - NokoshiX from the center, so both ends share
         ' one radius only when Root2 holds the square root of two.
-        Vij = (Apr2 - ZH) / Root2
+        Vij = (Apr2 - NokoshiX) / Root2
 
         If DataNo = 1 Then
             '---右下隅取り---'
@@ -64,9 +64,9 @@ Partial Public Class FormSumitori
             Ys(3) = Ys(2) - Vij
 
             Xs(4) = Xs(2)
-            Ys(4) = -Tate2 + ZH
+            Ys(4) = -Tate2 + NokoshiX
 
-            Xs(9) = Yoko2 - ZH
+            Xs(9) = Yoko2 - NokoshiX
             Ys(9) = -Tate2 + TR + Extend
             If Apr2 = 0.0 Then
                 Xs(11) = Xs(1)
@@ -78,7 +78,7 @@ Partial Public Class FormSumitori
             Xs(10) = Xs(11) + Vij
             Ys(10) = Ys(11) + Vij
 
-            Xs(5) = Yoko2 - 2 * CornerR + ZH
+            Xs(5) = Yoko2 - 2 * CornerR + NokoshiX
             Ys(5) = Ys(4)
 
             Xs(6) = Xs(5)
@@ -111,11 +111,11 @@ Partial Public Class FormSumitori
             Xs(3) = Xs(2) + Vij
             Ys(3) = Ys(2) - Vij
 
-            Xs(4) = Yoko2 - ZH
+            Xs(4) = Yoko2 - NokoshiX
             Ys(4) = Ys(2)
 
             Xs(9) = Yoko2 - TR - Extend
-            Ys(9) = Tate2 - ZH
+            Ys(9) = Tate2 - NokoshiX
 
             Xs(11) = Xs(9)
             If Apr2 = 0.0 Then
@@ -130,7 +130,7 @@ Partial Public Class FormSumitori
             Xs(5) = Xs(4)
             Ys(5) = Tate2 + Space
 
-            Xs(6) = Yoko2 - 2 * CornerR + ZH
+            Xs(6) = Yoko2 - 2 * CornerR + NokoshiX
             Ys(6) = Ys(5)
 
             Xs(7) = Yoko2 - CornerR
@@ -159,9 +159,9 @@ Partial Public Class FormSumitori
             Ys(3) = Ys(2) + Vij
 
             Xs(4) = Xs(2)
-            Ys(4) = Tate2 - ZH
+            Ys(4) = Tate2 - NokoshiX
 
-            Xs(9) = -Yoko2 + ZH
+            Xs(9) = -Yoko2 + NokoshiX
             Ys(9) = Tate2 - TR - Extend
             If Apr2 = 0.0 Then
                 Xs(11) = Xs(1)
@@ -173,7 +173,7 @@ Partial Public Class FormSumitori
             Xs(10) = Xs(11) - Vij
             Ys(10) = Ys(11) - Vij
 
-            Xs(5) = -Yoko2 + 2 * CornerR - ZH
+            Xs(5) = -Yoko2 + 2 * CornerR - NokoshiX
             Ys(5) = Ys(4)
 
             Xs(6) = Xs(5)
@@ -205,11 +205,11 @@ Partial Public Class FormSumitori
             Xs(3) = Xs(2) - Vij
             Ys(3) = Ys(2) + Vij
 
-            Xs(4) = -Yoko2 + ZH
+            Xs(4) = -Yoko2 + NokoshiX
             Ys(4) = Ys(2)
 
             Xs(9) = -Yoko2 + TR + Extend
-            Ys(9) = -Tate2 + ZH
+            Ys(9) = -Tate2 + NokoshiX
             Xs(11) = Xs(9)
             If Apr2 = 0.0 Then
                 Ys(11) = Ys(1)
@@ -223,7 +223,7 @@ Partial Public Class FormSumitori
             Xs(5) = Xs(4)
             Ys(5) = -Tate2 - Space
 
-            Xs(6) = -Yoko2 + 2 * CornerR - ZH
+            Xs(6) = -Yoko2 + 2 * CornerR - NokoshiX
             Ys(6) = Ys(5)
 
             Xs(7) = -Yoko2 + CornerR
@@ -273,17 +273,17 @@ Partial Public Class FormSumitori
                 ' about center 7 and point 8 is the return, while corners 1 and 3 run the arc from
                 ' 6 to 7 about center 8.
                 If DataNo = 2 Or DataNo = 4 Then
-                    If ZH < CornerR Then
+                    If NokoshiX < CornerR Then
                         ssw.WriteLine("G03X" & Format(Xv + Xs(6), "0.000") & "Y" & Format(Yv + Ys(6), "0.000") & "I" & Format(Xs(7) - Xs(5), "0.000") & "J" & Format(Ys(7) - Ys(5), "0.000"))
                     End If
                     ssw.WriteLine("G01X" & Format(Xv + Xs(8), "0.000") & "Y" & Format(Yv + Ys(8), "0.000"))
                 Else
                     ssw.WriteLine("G01X" & Format(Xv + Xs(6), "0.000") & "Y" & Format(Yv + Ys(6), "0.000"))
-                    ' The corner arc turns about point 8 with radius CornerR - ZH, so it is
+                    ' The corner arc turns about point 8 with radius CornerR - NokoshiX, so it is
                     ' written only while that radius is positive; otherwise the tool goes straight
-                    ' from point 6 to point 9. For example, CornerR 5 with ZH 2.1 gives a 2.9
+                    ' from point 6 to point 9. For example, CornerR 5 with NokoshiX 2.1 gives a 2.9
                     ' radius.
-                    If ZH < CornerR Then
+                    If NokoshiX < CornerR Then
                         ssw.WriteLine("G03X" & Format(Xv + Xs(7), "0.000") & "Y" & Format(Yv + Ys(7), "0.000") & "I" & Format(Xs(8) - Xs(6), "0.000") & "J" & Format(Ys(8) - Ys(6), "0.000"))
                     End If
                 End If
@@ -345,13 +345,13 @@ Partial Public Class FormSumitori
                 ssw.WriteLine("G01X" & Format(Xv + Xs(5), "0.000") & "Y" & Format(Yv + Ys(5), "0.000"))
 
                 If DataNo = 2 Or DataNo = 4 Then
-                    If ZH < CornerR Then
+                    If NokoshiX < CornerR Then
                         ssw.WriteLine("G03X" & Format(Xv + Xs(6), "0.000") & "Y" & Format(Yv + Ys(6), "0.000") & "I" & Format(Xs(7) - Xs(5), "0.000") & "J" & Format(Ys(7) - Ys(5), "0.000"))
                     End If
                     ssw.WriteLine("G01X" & Format(Xv + Xs(8), "0.000") & "Y" & Format(Yv + Ys(8), "0.000"))
                 Else
                     ssw.WriteLine("G01X" & Format(Xv + Xs(6), "0.000") & "Y" & Format(Yv + Ys(6), "0.000"))
-                    If ZH < CornerR Then
+                    If NokoshiX < CornerR Then
                         ssw.WriteLine("G03X" & Format(Xv + Xs(7), "0.000") & "Y" & Format(Yv + Ys(7), "0.000") & "I" & Format(Xs(8) - Xs(6), "0.000") & "J" & Format(Ys(8) - Ys(6), "0.000"))
                     End If
                 End If
@@ -393,13 +393,13 @@ Partial Public Class FormSumitori
             ssw.WriteLine("G01X" & Format(Xv + Xs(5), "0.000") & "Y" & Format(Yv + Ys(5), "0.000"))
 
             If DataNo = 2 Or DataNo = 4 Then
-                If ZH < CornerR Then
+                If NokoshiX < CornerR Then
                     ssw.WriteLine("G03X" & Format(Xv + Xs(6), "0.000") & "Y" & Format(Yv + Ys(6), "0.000") & "I" & Format(Xs(7) - Xs(5), "0.000") & "J" & Format(Ys(7) - Ys(5), "0.000"))
                 End If
                 ssw.WriteLine("G01X" & Format(Xv + Xs(8), "0.000") & "Y" & Format(Yv + Ys(8), "0.000"))
             Else
                 ssw.WriteLine("G01X" & Format(Xv + Xs(6), "0.000") & "Y" & Format(Yv + Ys(6), "0.000"))
-                If ZH < CornerR Then
+                If NokoshiX < CornerR Then
                     ssw.WriteLine("G03X" & Format(Xv + Xs(7), "0.000") & "Y" & Format(Yv + Ys(7), "0.000") & "I" & Format(Xs(8) - Xs(6), "0.000") & "J" & Format(Ys(8) - Ys(6), "0.000"))
                 End If
             End If

@@ -458,7 +458,7 @@ Partial Public Class FormUmizo
 
         Dim DatV(4) As Double
 
-        Dim GYY As Double
+        Dim Unit As Double
         Dim K As Integer
 
         Try
@@ -489,11 +489,11 @@ Partial Public Class FormUmizo
 
             'データ単位を１にする
             If DataUnit = 2 Then
-                GYY = 0.001
+                Unit = 0.001
             ElseIf DataUnit = 3 Then
-                GYY = 0.01
+                Unit = 0.01
             Else
-                GYY = 1
+                Unit = 1
             End If
 
             'データのある行を調べる
@@ -509,7 +509,7 @@ Partial Public Class FormUmizo
                 If NU Is Nothing Then
                     Exit Do
                 Else
-                    If GetData(GYY, NCflag, NU, 4, DatV) = True Then
+                    If GetData(Unit, NCflag, NU, 4, DatV) = True Then
                         ' Rows whose four values are all zero are dropped, because btnInputZ stops
                         ' counting at the first all-zero row; keeping one would hide every row
                         ' after it from the bulk fill.
