@@ -53,12 +53,14 @@ Public Class FormKeyTests
     End Sub
 
     <Fact>
-    Public Sub BlankEntryIsRefusedAndNothingWritten()
+    Public Sub BlankOrNonNumericEntryIsRefusedAndNothingWritten()
         Dim dir As String = Nothing
         Using f As FormKey = Open(dir, False), d As New Dialogs
             f.txtDia2.Text = ""
             f.btnExe.PerformClick()
-            Assert.Equal({"空白のデータがあります。水色以外の空白部分を入力してください。"}, d.Messages)
+            f.txtDia2.Text = "x"
+            f.btnExe.PerformClick()
+            Assert.Equal({"空白のデータがあります。水色以外の空白部分を入力してください。", "数値以外のデータがあります。数値を入力してください。"}, d.Messages)
         End Using
         Assert.Empty(Directory.GetFiles(dir, "*.nc"))
         Directory.Delete(dir, True)

@@ -71,12 +71,14 @@ Public Class FormSikakuanaTests
     End Sub
 
     <Fact>
-    Public Sub BlankEntryIsRefusedAndNothingWritten()
+    Public Sub BlankOrNonNumericEntryIsRefusedAndNothingWritten()
         Dim dir As String = NewDir()
         Using f As FormSikakuana = OpenFilled(dir), d As New Dialogs
             f.txtCornerR.Text = ""
             f.btnExe.PerformClick()
-            Assert.Equal({"空白のデータがあります。水色以外の空白部分を入力してください。"}, d.Messages)
+            f.txtCornerR.Text = "x"
+            f.btnExe.PerformClick()
+            Assert.Equal({"空白のデータがあります。水色以外の空白部分を入力してください。", "数値以外のデータがあります。数値を入力してください。"}, d.Messages)
         End Using
         Assert.Empty(Directory.GetFiles(dir))
         Directory.Delete(dir, True)

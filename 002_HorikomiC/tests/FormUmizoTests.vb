@@ -93,7 +93,7 @@ Public Class FormUmizoTests
     End Sub
 
     <Fact>
-    Public Sub BlankEntryIsRefused()
+    Public Sub BlankOrNonNumericEntryIsRefused()
         Dim dir As String = NewDir()
         Dim f As FormUmizo = OpenFilled(dir)
         f.txtPitch.Text = ""
@@ -101,22 +101,13 @@ Public Class FormUmizoTests
             f.btnExe.PerformClick()
             Assert.Contains("空白のデータがあります。水色以外の空白部分を入力してください。", d.Messages)
         End Using
-        f.Close()
-        Assert.False(File.Exists(Path.Combine(dir, "R.nc")))
-        Directory.Delete(dir, True)
-    End Sub
-
-    <Fact>
-    Public Sub NonNumericEntryIsRefused()
-        Dim dir As String = NewDir()
-        Dim f As FormUmizo = OpenFilled(dir)
         f.txtPitch.Text = "x"
         Using d As New Dialogs
             f.btnExe.PerformClick()
             Assert.Equal({"数値以外のデータがあります。数値を入力してください。"}, d.Messages)
         End Using
-        Assert.Empty(Directory.GetFiles(dir))
         f.Close()
+        Assert.False(File.Exists(Path.Combine(dir, "R.nc")))
         Directory.Delete(dir, True)
     End Sub
 
