@@ -98,6 +98,9 @@ Public Class FormKey2Tests
             f.btnInputZ.PerformClick()
             Assert.Equal({"1 件読み込みました。", "データは 1 行です。"}, d.Messages)
             Assert.Equal({20.0, 10.0, -3.0, 90.0, 40.0, 20.0, 6.0, 4.0}, Enumerable.Range(0, 8).Select(Function(c) CDbl(f.DataGridView1(c, 0).Value)))
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
             f.DataGridView1.CurrentCell = f.DataGridView1(0, 0)
             f.btnInsert.PerformClick()
             Assert.Equal("0", f.DataGridView1(0, 0).Value)

@@ -108,6 +108,9 @@ Public Class FormKeyTests
             ' Read again onto those three rows: only the file's two lines are counted.
             f.btnRead.PerformClick()
             Assert.Equal("2 件読み込みました。", d.Messages.Last())
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
         End Using
         Directory.Delete(dir, True)
     End Sub

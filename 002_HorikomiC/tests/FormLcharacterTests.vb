@@ -133,6 +133,9 @@ Public Class FormLcharacterTests
             Assert.Equal({"2 件読み込みました。", "データは 3 行です。"}, d.Messages)
             Dim rows = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value)))
             Assert.Equal({"0 5 -3 30", "100 50 -3 30", "-20.5 7 -3 30"}, rows)
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
         End Using
         Directory.Delete(dir, True)
     End Sub

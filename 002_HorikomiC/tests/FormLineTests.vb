@@ -108,6 +108,9 @@ Public Class FormLineTests
             f.btnInsert.PerformClick()
             Assert.Equal("0", f.DataGridView1(0, 0).Value)
             Assert.Equal(10.0, f.DataGridView1(0, 1).Value)
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
         End Using
         Directory.Delete(dir, True)
     End Sub

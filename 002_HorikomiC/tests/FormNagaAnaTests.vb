@@ -104,6 +104,9 @@ Public Class FormNagaAnaTests
             Assert.Equal({"2 件読み込みました。", "データは 2 行です。"}, d.Messages)
             Dim rows = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value))).ToArray()
             Assert.Equal({"100 50 -3 0", "0   ", "-10.5 20 -3 30", "   "}, rows)
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
         End Using
         Directory.Delete(dir, True)
     End Sub

@@ -151,6 +151,9 @@ Public Class FormSikakuana2Tests
             f.textCR.Text = "9"
             f.btnInputZ.PerformClick()
             Assert.Equal({"1 件読み込みました。", "データは 1 行です。"}, d.Messages)
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
         End Using
         Assert.Equal("100 50 0 0 40 30 8 4 4", File.ReadAllText(Path.Combine(dir, "pts.txt")).Trim())
         Dim row = Enumerable.Range(0, 9).Select(Function(c) CDbl(f.DataGridView1(c, 0).Value))

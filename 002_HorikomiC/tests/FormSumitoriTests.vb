@@ -130,6 +130,9 @@ Public Class FormSumitoriTests
             Assert.Equal({"2 件読み込みました。", "データは 1 行です。"}, d.Messages)
             Assert.Equal({-3.0, -1.0}, {CDbl(f.DataGridView1(2, 0).Value), CDbl(f.DataGridView1(2, 2).Value)})
             Assert.Equal({10.0, 90.0}, {CDbl(f.DataGridView1(0, 0).Value), CDbl(f.DataGridView1(3, 2).Value)})
+            ' Text that is not a number gives a message, not an exception.
+            f.TextZ.Text = "x"
+            f.btnInputZ.PerformClick()
         End Using
         Directory.Delete(dir, True)
     End Sub
