@@ -14,7 +14,7 @@ Partial Public Class FormNagaAna
         Dim Fdisp As FormGraphCircle
 
         Fdisp = New FormGraphCircle
-        Try
+        Using Fdisp
 
 
         '仕上のラインで表示
@@ -44,9 +44,7 @@ Partial Public Class FormNagaAna
             End If
             Fdisp.ShowDialog()
         End If
-        Finally
-            Fdisp.Dispose()
-        End Try
+        End Using
 
     End Sub
 #End Region
@@ -60,7 +58,7 @@ Partial Public Class FormNagaAna
         Dim Fdisp As FormGraphCircle
 
         Fdisp = New FormGraphCircle
-        Try
+        Using Fdisp
 
 
         If analysis(0) = True Then '描画用の座標作成
@@ -86,9 +84,7 @@ Partial Public Class FormNagaAna
             End If
             Fdisp.ShowDialog()
         End If
-        Finally
-            Fdisp.Dispose()
-        End Try
+        End Using
 
     End Sub
 #End Region
@@ -509,7 +505,7 @@ Partial Public Class FormNagaAna
         Dim FTime As FormNcTime
 
         FTime = New FormNcTime
-        Try
+        Using FTime
 
         'NC時間計算(荒取)
         If analysis(0) = True Then '描画用の座標作成
@@ -538,9 +534,7 @@ Partial Public Class FormNagaAna
             FTime.ShowDialog()
 
         End If
-        Finally
-            FTime.Dispose()
-        End Try
+        End Using
     End Sub
 
     '----------------------------------------------------------------------------------
@@ -551,7 +545,7 @@ Partial Public Class FormNagaAna
         Dim FTime As FormNcTime
 
         FTime = New FormNcTime
-        Try
+        Using FTime
 
         'NC時間計算(仕上)
         If analysis(0) = True Then '描画用の座標作成
@@ -578,9 +572,7 @@ Partial Public Class FormNagaAna
             FTime.LblFile.Text = txtFile2.Text  'ファイル名表示
             FTime.ShowDialog()
         End If
-        Finally
-            FTime.Dispose()
-        End Try
+        End Using
 
     End Sub
 #End Region
